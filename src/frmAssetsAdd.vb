@@ -626,7 +626,7 @@ Public Class frmAssetsAdd
             'No need to upload this to server as it was saved into the table on the server side.
             Try
                 Dim strOutPutFile As String = g_strDeviceAssetDir & "\" & "AssetAdd.csv"
-                CreateCSVFileUNCPath(mySb.ToString, strOutPutFile, True)
+                clsMethods.CreateCSVFileUNCPath(mySb.ToString, strOutPutFile, True)
             Catch ex As Exception
 
             End Try

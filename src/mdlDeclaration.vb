@@ -76,6 +76,7 @@ Module mdlDeclaration
 	''' Without an As clause this field is Object holding a boxed Integer 250.
 	''' </summary>
 	Public g_intRFIDTransmitPowerIndex = 250
+	Public g_intRFIDAccessPassword As Integer = 0
 #End Region
 
     ''' <summary>
