@@ -31,7 +31,7 @@ Partial Class frmSplash
         Me.lblTitle.Location = New System.Drawing.Point(4, 60)
         Me.lblTitle.Name = "lblTitle"
         Me.lblTitle.Size = New System.Drawing.Size(232, 50)
-        Me.lblTitle.Text = "Fire Emergency Mobility"
+        Me.lblTitle.Text = "Valtatia - DRAVITEC Mobility"
         Me.lblTitle.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
         '
         'lblStatus
@@ -73,7 +73,7 @@ Partial Class frmSplash
         Me.Controls.Add(Me.lblTitle)
         Me.Location = New System.Drawing.Point(0, 0)
         Me.Name = "frmSplash"
-        Me.Text = "Fire Emergency Mobility"
+        Me.Text = "Valtatia - DRAVITEC Mobility"
         Me.ResumeLayout(False)
 
     End Sub
