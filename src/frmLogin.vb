@@ -230,6 +230,8 @@ Public Class frmLogin
             '-----------------------------------------------------------------
             If strPassword = g_strLoginPassword Then
                 g_strLoginID = strUsername
+                g_strRequestorID = strUsername
+                g_strRequestorName = strSQLReqID
                 ' Setting DialogResult closes the dialog, and Closing then releases the scanner.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else

@@ -15,6 +15,7 @@ Public Module TestEnvironment
         g_strDeviceIndicateSyncDir = strFolder & "/SyncReady"
         g_strDeviceAssetDir = strFolder & "/Asset"
         g_strDeviceRFIDTagDir = strFolder & "/RFIDTag"
+        g_tmrSyncDetect = New Timer With {.Interval = 5000}
         UiHelper.Reset()
         Return strFolder
     End Function
@@ -29,6 +30,55 @@ Public Module TestEnvironment
         End Using
         Return strFolder
     End Function
+
+    Private s_Server As SqlServerStandIn.TdsServer
+
+    ''' <summary>
+    ''' Starts the SQL Server stand-in on a free port with empty databases and points the program's
+    ''' connection string at it.
+    ''' </summary>
+    Public Sub NewCentralServer()
+        If s_Server IsNot Nothing Then s_Server.Stop()
+        s_Server = New SqlServerStandIn.TdsServer(0, Path.Combine(NewFolder(), "sqldata"), "sa", "<password>")
+        g_strSQLConnectionString = "Data Source=127.0.0.1," & s_Server.Port & "; Initial Catalog=ValtatiaNexusMobilityAddon; User ID=sa; Password=<password>;"
+    End Sub
+
+    ''' <summary>
+    ''' Runs statements on the central server through the real SQL client.
+    ''' </summary>
+    Public Sub Central(ByVal ParamArray strStatements As String())
+        Using conn As New SqlClient.SqlConnection(g_strSQLConnectionString)
+            conn.Open()
+            For Each strSQL As String In strStatements
+                Using cmd As New SqlClient.SqlCommand(strSQL, conn)
+                    cmd.ExecuteNonQuery()
+                End Using
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A requestor, an item in bin B1 with 10 on hand, and the finance codes of one valid link.
+    ''' </summary>
+    Public Sub SeedCentral()
+        Central("INSERT INTO DBSpcde..requestor VALUES ('JSMITH', 'John Smith', 'DFES')",
+                "INSERT INTO DBSpcde..ship_to_addr VALUES ('ST01', 'Main Store', 'DFES')",
+                "INSERT INTO DBSiplm..inventory_bin VALUES ('DFES', 'FM', 'ITEM1', 'B1', 10)",
+                "INSERT INTO DBSpplm..item_stockroom VALUES ('DFES', 'FM', 'ITEM1', 'Y')",
+                "INSERT INTO DBSpplm..item_plan VALUES ('DFES', 'ITEM1', 'Hose reel')",
+                "INSERT INTO DBSpmam..item VALUES ('ITEM1', 'EA')",
+                "INSERT INTO DBSuomm..unit_of_measure VALUES ('EA')",
+                "INSERT INTO DBSosst..ROB_OBJECT_GROUP VALUES ('G1', 'Financials')",
+                "INSERT INTO DBSosst..SRG_STRUCTURE VALUES ('S1', 'Account', 'G1')",
+                "INSERT INTO DBSosst..SRG_STRUCTURE VALUES ('S2', 'Fund', 'G1')",
+                "INSERT INTO DBSosst..SRG_STRUCTURE VALUES ('S3', 'Project', 'G1')",
+                "INSERT INTO DBSosst..SRG_POINT VALUES ('260', 'Stores', 'S1', 'G1', 'TRUE', 'D')",
+                "INSERT INTO DBSosst..SRG_POINT VALUES ('F1', 'Fund one', 'S2', 'G1', 'TRUE', 'D')",
+                "INSERT INTO DBSosst..SRG_POINT VALUES ('P1', 'Project one', 'S3', 'G1', 'TRUE', 'D')",
+                "INSERT INTO DBSosst..SRG_POINT VALUES ('P2', 'Old project CLOSED', 'S3', 'G1', 'TRUE', 'D')",
+                "INSERT INTO DBSglep..ldr_acct VALUES ('DFES', 'CC1', '260', 'F1', 'P1', 'O', 'A')",
+                "INSERT INTO DBSglep..ldr_acct VALUES ('DFES', 'CC2', '260', 'F1', 'P2', 'O', 'A')")
+    End Sub
 
     Public Function Query(ByVal strSQL As String) As DataTable
         Dim dt As New DataTable

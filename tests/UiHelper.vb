@@ -31,7 +31,7 @@ Public Module UiHelper
     End Sub
 
     ''' <summary>
-    ''' Runs the action on each screen of type T when it opens.
+    ''' Runs the action once, on the next screen of type T that opens.
     ''' </summary>
     Public Sub OnForm(Of T As Form)(ByVal action As Action(Of T))
         m_Handlers.Add(New KeyValuePair(Of Type, Action(Of Form))(GetType(T), Sub(f) action(DirectCast(f, T))))
@@ -86,7 +86,11 @@ Public Module UiHelper
             For Each kv In m_Handlers.ToList()
                 If kv.Key.IsInstanceOfType(f) Then
                     m_Seen.Add(f)
-                    kv.Value.Invoke(f)
+                    m_Handlers.Remove(kv)
+                    ' Posted rather than run here, so that ticks go on answering the message boxes
+                    ' and screens that the action opens.
+                    Dim handler As Action(Of Form) = kv.Value
+                    f.BeginInvoke(New MethodInvoker(Sub() handler.Invoke(f)))
                     Exit For
                 End If
             Next

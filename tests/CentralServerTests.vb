@@ -1,0 +1,98 @@
+<Collection("UI")>
+Public Class CentralServerTests
+
+    Public Sub New()
+        TestEnvironment.NewCentralServer()
+        TestEnvironment.SeedCentral()
+    End Sub
+
+    Private Function TryLogin(ByVal strCode As String, ByVal strPassword As String) As DialogResult
+        Dim result As DialogResult
+        UiHelper.OnForm(Of frmLogin)(Sub(f)
+                                           f.txtUsername.Text = strCode
+                                           f.txtPassword.Text = strPassword
+                                           f.btnOK.PerformClick()
+                                           If f.DialogResult = DialogResult.None Then f.btnCancel.PerformClick()
+                                       End Sub)
+        Using f As New frmLogin
+            result = f.ShowDialog()
+        End Using
+        Return result
+    End Function
+
+    <Fact>
+    Public Sub LoginWithKnownCodeAndPasswordSetsTheRequestor()
+        g_strRequestorID = ""
+        Assert.Equal(DialogResult.OK, TryLogin("jsmith", "<LOGIN_PASSWORD>"))
+        Assert.Empty(UiHelper.Messages)
+        Assert.Equal("jsmith", g_strLoginID)
+        Assert.Equal("jsmith", g_strRequestorID)
+        Assert.Equal("John Smith", g_strRequestorName)
+    End Sub
+
+    <Fact>
+    Public Sub LoginRefusesUnknownCodeWrongPasswordAndEmptyFields()
+        Assert.Equal(DialogResult.Cancel, TryLogin("NOBODY", "<LOGIN_PASSWORD>"))
+        Assert.Equal(DialogResult.Cancel, TryLogin("JSMITH", "wrong"))
+        Assert.Equal(DialogResult.Cancel, TryLogin("", "x"))
+        Assert.Equal(DialogResult.Cancel, TryLogin("JSMITH", ""))
+        Assert.Equal({"Invalid Login Code or Password.", "Invalid Login Code or Password.", "Please enter Login Code.", "Please enter Password."}, UiHelper.Messages.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub ScanFillsTheLoginCode()
+        Dim strScans As String = Path.Combine(Environment.CurrentDirectory, "scans.txt")
+        File.WriteAllText(strScans, "")
+        Environment.SetEnvironmentVariable("SCANNER_FILE", strScans)
+        g_strDevice = "Motorola"
+        Dim strScanned As String = Nothing
+        UiHelper.OnForm(Of frmLogin)(Sub(f)
+                                           UiHelper.Pump(400)
+                                           File.AppendAllText(strScans, "JSMITH" & vbLf)
+                                           UiHelper.WaitFor(Function() f.txtUsername.Text.Length > 0)
+                                           strScanned = f.txtUsername.Text
+                                           f.btnCancel.PerformClick()
+                                       End Sub)
+        Using f As New frmLogin
+            f.ShowDialog()
+        End Using
+        Assert.Equal("JSMITH", strScanned)
+    End Sub
+
+    <Fact>
+    Public Sub ItemLookupSearchesByIdAndDescription()
+        Dim dtByID As DataTable = clsDBItem.GetItemSQL("ITEM1", "")
+        Assert.Equal(1, dtByID.Rows.Count)
+        Assert.Equal("B1", dtByID.Rows(0)("BinID"))
+        Assert.Equal("10", dtByID.Rows(0)("OnHandQty"))
+        Assert.Equal("EA", dtByID.Rows(0)("UnitOfMeasure"))
+        Assert.Equal(1, clsDBItem.GetItemSQL("ITEM1", "hose").Rows.Count)
+        Assert.Equal(0, clsDBItem.GetItemSQL("ITEM1", "ladder").Rows.Count)
+        Assert.Equal(0, clsDBItem.GetItemSQL("ITEM9", "").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub FinanceCodeAndShipToChecks()
+        Assert.True(clsDBCostCentre.CheckCostCentreSQL("CC1"))
+        Assert.False(clsDBCostCentre.CheckCostCentreSQL("CC9"))
+        Assert.True(clsDBAccount.CheckAccountSQL("260"))
+        Assert.False(clsDBAccount.CheckAccountSQL("999"))
+        Assert.True(clsDBFund.CheckFundSQL("F1"))
+        Assert.False(clsDBFund.CheckFundSQL("F9"))
+        Assert.True(clsDBProject.CheckProjectSQL("P1"))
+        Assert.False(clsDBProject.CheckProjectSQL("P2"))
+        Assert.True(clsDBValidAccountLink.CheckValidAccountLinkSQL("DFES", "CC1", "260", "F1", "P1"))
+        Assert.False(clsDBValidAccountLink.CheckValidAccountLinkSQL("DFES", "CC1", "260", "F1", "P2"))
+        Assert.True(clsDBShipTo.CheckShipToSQL("ST01"))
+        Assert.False(clsDBShipTo.CheckShipToSQL("ST99"))
+        Assert.Equal("Main Store", clsDBShipTo.GetShipToSQL("ST", "").Rows(0)("Name"))
+        Assert.Equal("EA", clsDBUOM.GetUOMSQL().Rows(0)("UnitOfMeasure"))
+    End Sub
+
+    <Fact>
+    Public Sub ServerErrorsReachTheProgramAsSqlException()
+        Dim ex = Assert.Throws(Of SqlClient.SqlException)(Sub() TestEnvironment.Central("SELECT x FROM nowhere"))
+        Assert.Contains("nowhere", ex.Message)
+    End Sub
+
+End Class
