@@ -95,4 +95,76 @@ Public Class CentralServerTests
         Assert.Contains("nowhere", ex.Message)
     End Sub
 
+    <Fact>
+    Public Sub SettingsBehindTheAdminPasswordTestQueryAndSaveTheServer()
+        Dim strQueryCount As String = Nothing
+        Dim strInsertCount As String = Nothing
+        UiHelper.OnForm(Of frmLogin)(Sub(f)
+                                           UiHelper.Tap(f.pbSetting)
+                                           f.btnCancel.PerformClick()
+                                       End Sub)
+        UiHelper.OnForm(Of frmAdminPass)(Sub(f)
+                                               f.txtPassword.Text = "wrong"
+                                               f.btnOk.PerformClick()
+                                               f.txtPassword.Text = "<ADMIN_PASSWORD>"
+                                               f.btnOk.PerformClick()
+                                           End Sub)
+        UiHelper.OnForm(Of frmSettings)(Sub(f)
+                                              UiHelper.Tap(f.btnDBTestConnection)
+                                              Dim strPassword As String = f.txtDBPassword.Text
+                                              f.txtDBPassword.Text = "wrong"
+                                              UiHelper.Tap(f.btnDBTestConnection)
+                                              f.txtDBPassword.Text = strPassword
+                                              UiHelper.Tap(f.btnDBTestConnection)
+                                              f.txtSQLQuery.Text = "INSERT INTO DBSpcde..requestor VALUES ('AJONES', 'Ann Jones', 'DFES')"
+                                              UiHelper.Tap(f.btnExecSQLQuery)
+                                              strInsertCount = f.lblSQLQueryTotalRecord.Text
+                                              f.txtSQLQuery.Text = "SELECT requestor_id, name FROM DBSpcde..requestor"
+                                              UiHelper.Tap(f.btnExecSQLQuery)
+                                              strQueryCount = f.lblSQLQueryTotalRecord.Text
+                                              f.btnSave.PerformClick()
+                                          End Sub)
+        Using f As New frmLogin
+            f.ShowDialog()
+        End Using
+
+        Assert.Equal({"Wrong password.", "Connection Successful!", "Connection Failure!", "Connection Successful!", "Saved successfully!"}, UiHelper.Messages.ToArray())
+        Assert.Equal("0", strInsertCount)
+        Assert.Equal("2", strQueryCount)
+        Dim strPort As String = clsMethods.GetSQLServerDetails(g_strSQLConnectionString).SQLPort
+        Assert.Equal(strPort, clsMethods.GetSQLServerDetails(clsSettings.LoadSettings().SQLConnectionString).SQLPort)
+        Assert.Equal("Ann Jones", clsDBRequestor.GetRequestorSQL("AJONES"))
+    End Sub
+
+    <Fact>
+    Public Sub ItemLookupFromTheMenuSearchesByTypedAndScannedId()
+        Dim strScans As String = Path.Combine(Environment.CurrentDirectory, "scans.txt")
+        File.WriteAllText(strScans, "")
+        Environment.SetEnvironmentVariable("SCANNER_FILE", strScans)
+        g_strDevice = "Motorola"
+        Dim strTyped As String = Nothing
+        Dim strScanned As String = Nothing
+        UiHelper.OnForm(Of frmMenu)(Sub(f)
+                                          f.btnItemLookup.PerformClick()
+                                          UiHelper.Tap(f.pbExit)
+                                      End Sub)
+        UiHelper.OnForm(Of frmItems)(Sub(f)
+                                           f.txtItemID.Text = "ITEM1"
+                                           UiHelper.Tap(f.btnSearchItemCode)
+                                           strTyped = f.lblTotalRecord.Text
+                                           f.txtItemID.Text = ""
+                                           f.lblTotalRecord.Text = ""
+                                           UiHelper.Pump(400)
+                                           File.AppendAllText(strScans, "ITEM1" & vbLf)
+                                           UiHelper.WaitFor(Function() f.lblTotalRecord.Text.Length > 0)
+                                           strScanned = f.txtItemID.Text & ":" & f.lblTotalRecord.Text
+                                           f.Close()
+                                       End Sub)
+        Using f As New frmMenu
+            Assert.Equal(DialogResult.Cancel, f.ShowDialog())
+        End Using
+        Assert.Equal("1", strTyped)
+        Assert.Equal("ITEM1:1", strScanned)
+    End Sub
+
 End Class
