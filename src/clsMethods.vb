@@ -99,7 +99,7 @@ Public Class clsMethods
 
         strUsername = g_strExportFolderDomain & "\" & g_strExportFolderUsername
         strPassword = g_strExportFolderPassword
-        strRootPath = g_strExportFolderRootPath
+        strRootPath = g_strExportFolderUNCPath
 
         Network.MapDrive(IntPtr.Zero, strRootPath, "REM", strUsername, strPassword)
 

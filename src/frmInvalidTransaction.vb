@@ -107,7 +107,7 @@ Public Class frmInvalidTransaction
                     If stBuilder.ToString.Trim.Length > 0 Then
                         Try
                             ' Every processed transaction goes to the same LoadRic.csv.
-                            Dim strFileName As String = g_strExportFolderRootPath & "\" & g_strExportFolderRIC & "\" & "LoadRic.csv"
+                            Dim strFileName As String = g_strExportFolderRootPath & g_strExportFolderRIC & "\" & "LoadRic.csv"
                             clsMethods.CreateCSVFileUNCPath(stBuilder.ToString, strFileName, True)
                         Catch ex As Exception
                         End Try

@@ -388,7 +388,7 @@ Public Class frmReceipt
         ' The file is written only when at least one row was built.
         If sbLine.ToString.Trim.Length > 0 Then
             Try
-                Dim strFilePath As String = g_strExportFolderRootPath & "\" & g_strExportFolderReceipt & "\LoadReceipt.csv"
+                Dim strFilePath As String = g_strExportFolderRootPath & g_strExportFolderReceipt & "\LoadReceipt.csv"
                 ' Any exception here is dropped. The reset below still runs, so the lines are
                 ' cleared even if the file was not written.
                 clsMethods.CreateCSVFileUNCPath(sbLine.ToString, strFilePath, True)

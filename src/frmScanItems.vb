@@ -358,7 +358,7 @@ Public Class frmScanItems
     End Sub
 
     ''' <summary>
-    ''' Writes every exported row as one CSV line to the receipt folder, then clears the local
+    ''' Writes every exported row as one CSV line to the stocktake folder, then clears the local
     ''' stocktake data.
     ''' </summary>
     Private Sub ExportStocktakeToCSV()
@@ -409,7 +409,7 @@ Public Class frmScanItems
             If sbTemp.ToString.Trim.Length > 0 Then
                 'Save to file
                 Try
-                    strCSVFilename = g_strExportFolderRootPath & "\" & g_strExportFolderReceipt & "\" & "STOCKTAKE_" & System.DateTime.Now.ToString("ddMMyyyyHHmmssfff") & ".csv"
+                    strCSVFilename = g_strExportFolderRootPath & g_strExportFolderStocktake & "\" & "STOCKTAKE_" & System.DateTime.Now.ToString("ddMMyyyyHHmmssfff") & ".csv"
                     clsMethods.CreateCSVFileUNCPath(sbTemp.ToString, strCSVFilename, True)
                     ' Runs only if the file call returned without throwing, so a failed write
                     ' leaves the local rows for the next save.
