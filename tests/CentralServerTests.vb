@@ -41,15 +41,10 @@ Public Class CentralServerTests
 
     <Fact>
     Public Sub ScanFillsTheLoginCode()
-        Dim strScans As String = Path.Combine(Environment.CurrentDirectory, "scans.txt")
-        File.WriteAllText(strScans, "")
-        Environment.SetEnvironmentVariable("SCANNER_FILE", strScans)
-        g_strDevice = "Motorola"
+        TestEnvironment.NewScanner()
         Dim strScanned As String = Nothing
         UiHelper.OnForm(Of frmLogin)(Sub(f)
-                                           UiHelper.Pump(400)
-                                           File.AppendAllText(strScans, "JSMITH" & vbLf)
-                                           UiHelper.WaitFor(Function() f.txtUsername.Text.Length > 0)
+                                           TestEnvironment.Scan("JSMITH")
                                            strScanned = f.txtUsername.Text
                                            f.btnCancel.PerformClick()
                                        End Sub)
@@ -138,10 +133,7 @@ Public Class CentralServerTests
 
     <Fact>
     Public Sub ItemLookupFromTheMenuSearchesByTypedAndScannedId()
-        Dim strScans As String = Path.Combine(Environment.CurrentDirectory, "scans.txt")
-        File.WriteAllText(strScans, "")
-        Environment.SetEnvironmentVariable("SCANNER_FILE", strScans)
-        g_strDevice = "Motorola"
+        TestEnvironment.NewScanner()
         Dim strTyped As String = Nothing
         Dim strScanned As String = Nothing
         UiHelper.OnForm(Of frmMenu)(Sub(f)
@@ -154,9 +146,7 @@ Public Class CentralServerTests
                                            strTyped = f.lblTotalRecord.Text
                                            f.txtItemID.Text = ""
                                            f.lblTotalRecord.Text = ""
-                                           UiHelper.Pump(400)
-                                           File.AppendAllText(strScans, "ITEM1" & vbLf)
-                                           UiHelper.WaitFor(Function() f.lblTotalRecord.Text.Length > 0)
+                                           TestEnvironment.Scan("ITEM1")
                                            strScanned = f.txtItemID.Text & ":" & f.lblTotalRecord.Text
                                            f.Close()
                                        End Sub)

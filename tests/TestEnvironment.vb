@@ -80,6 +80,41 @@ Public Module TestEnvironment
                 "INSERT INTO DBSglep..ldr_acct VALUES ('DFES', 'CC2', '260', 'F1', 'P2', 'O', 'A')")
     End Sub
 
+    ''' <summary>
+    ''' A local folder standing as the export share, with its RIC, Receipt and Stocktake folders.
+    ''' </summary>
+    Public Function NewShare() As String
+        Dim strShare As String = Path.Combine(Environment.CurrentDirectory, "share")
+        For Each strFolder In {"RIC", "Receipt", "Stocktake"}
+            Directory.CreateDirectory(Path.Combine(strShare, strFolder))
+        Next
+        g_strExportFolderUNCPath = strShare
+        g_strExportFolderRIC = "RIC"
+        g_strExportFolderReceipt = "Receipt"
+        g_strExportFolderStocktake = "Stocktake"
+        Return strShare
+    End Function
+
+    ''' <summary>
+    ''' Points the scanner stand-in at a new scan file and returns its path.
+    ''' </summary>
+    Public Function NewScanner() As String
+        Dim strScans As String = Path.Combine(Environment.CurrentDirectory, "scans.txt")
+        File.WriteAllText(strScans, "")
+        Environment.SetEnvironmentVariable("SCANNER_FILE", strScans)
+        g_strDevice = "Motorola"
+        Return strScans
+    End Function
+
+    ''' <summary>
+    ''' Scans a barcode once the screen has armed its read.
+    ''' </summary>
+    Public Sub Scan(ByVal strBarcode As String)
+        UiHelper.Pump(400)
+        File.AppendAllText(Environment.GetEnvironmentVariable("SCANNER_FILE"), strBarcode & vbLf)
+        UiHelper.Pump(600)
+    End Sub
+
     Public Function Query(ByVal strSQL As String) As DataTable
         Dim dt As New DataTable
         Using conn As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & g_strDatabaseFile)

@@ -17,6 +17,7 @@ Public Module UiHelper
 
     Private ReadOnly m_Handlers As New List(Of KeyValuePair(Of Type, Action(Of Form)))
     Private ReadOnly m_Seen As New HashSet(Of Form)
+    Private ReadOnly m_Answered As New Dictionary(Of Form, String)
     Private WithEvents m_Timer As Timer
 
     Public Sub Reset()
@@ -24,6 +25,7 @@ Public Module UiHelper
         Answers.Clear()
         m_Handlers.Clear()
         m_Seen.Clear()
+        m_Answered.Clear()
         If m_Timer Is Nothing Then
             m_Timer = New Timer With {.Interval = 50}
         End If
@@ -72,17 +74,22 @@ Public Module UiHelper
         For Each f As Form In Application.OpenForms.Cast(Of Form)().ToList()
             If m_Seen.Contains(f) OrElse Not f.Visible Then Continue For
             If f.GetType().Name = "MessageBoxForm" Then
-                m_Seen.Add(f)
-                Dim fld As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
-                Messages.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))))
+                If Not m_Answered.ContainsKey(f) Then
+                    Dim fld As FieldInfo = f.GetType().GetField("msgbox_text", BindingFlags.Instance Or BindingFlags.NonPublic)
+                    Messages.Add(If(fld Is Nothing, f.Text, CStr(fld.GetValue(f))))
+                    m_Answered(f) = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
+                End If
                 Dim lstButtons As List(Of Button) = f.Controls.OfType(Of Button)().ToList()
-                Dim strAnswer As String = If(Answers.Count > 0, Answers.Dequeue(), Nothing)
-                Dim btn As Button = lstButtons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = strAnswer)
+                Dim btn As Button = lstButtons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = m_Answered(f))
                 If btn Is Nothing Then btn = lstButtons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "Yes")
                 If btn Is Nothing Then btn = lstButtons.FirstOrDefault(Function(b) b.Text.Replace("&", "") = "OK")
-                If btn IsNot Nothing Then btn.PerformClick()
+                ' Posted, and again on each tick while the box stays open, so that a box that
+                ' is not yet ready, or that a click opens in turn, is answered all the same.
+                If btn IsNot Nothing Then f.BeginInvoke(New MethodInvoker(AddressOf btn.PerformClick))
                 Continue For
             End If
+            ' A screen's Load may pump messages (DoEvents); its action waits until Load is over.
+            If New Diagnostics.StackTrace().GetFrames().Any(Function(fr) fr.GetMethod().Name = "OnLoad") Then Continue For
             For Each kv In m_Handlers.ToList()
                 If kv.Key.IsInstanceOfType(f) Then
                     m_Seen.Add(f)

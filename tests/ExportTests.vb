@@ -1,0 +1,63 @@
+<Collection("UI")>
+Public Class ExportTests
+
+    Private ReadOnly m_strShare As String
+
+    Public Sub New()
+        TestEnvironment.NewCentralServer()
+        TestEnvironment.SeedCentral()
+        TestEnvironment.Central("INSERT INTO DBSosst..SRG_POINT VALUES ('P3', 'Project three', 'S3', 'G1', 'TRUE', 'D')")
+        Dim strSqlConnection As String = g_strSQLConnectionString
+        TestEnvironment.NewDatabase()
+        g_strSQLConnectionString = strSqlConnection
+        m_strShare = TestEnvironment.NewShare()
+        TestEnvironment.NewScanner()
+        g_strDefaultEntity = "DFES"
+        g_strRequestorID = "JSMITH"
+        g_strRequestorName = "John Smith"
+        g_AppSettings.PrefixNBRRef = "1"
+        g_AppSettings.CurrentNBRRef = "000041"
+    End Sub
+
+    ''' <summary>
+    ''' Adds one line through frmInventoryControl: the item scanned, then quantity and codes.
+    ''' </summary>
+    Private Sub AddLine(ByVal strItem As String, ByVal strQty As String, ByVal strProject As String)
+        UiHelper.OnForm(Of frmInventoryControl)(Sub(f)
+                                                      TestEnvironment.Scan(strItem)
+                                                      f.txtIssueQty.Text = strQty
+                                                      f.txtCostCentre.Text = "CC1"
+                                                      f.txtAccount.Text = "260"
+                                                      f.txtFund.Text = "F1"
+                                                      f.txtProject.Text = strProject
+                                                      UiHelper.Tap(f.btnAddItem)
+                                                      If f.DialogResult = DialogResult.None Then UiHelper.Tap(f.pbExit)
+                                                  End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DirectIssueExportsValidLinesAndKeepsInvalidOnes()
+        UiHelper.OnForm(Of frmDirectIssue)(Sub(f)
+                                                 AddLine("ITEM1", "3", "P1")
+                                                 f.btnAddItem.PerformClick()
+                                                 AddLine("ITEM1", "2", "P3")
+                                                 f.btnAddItem.PerformClick()
+                                                 AddLine("ITEM1", "11", "P1")
+                                                 f.btnAddItem.PerformClick()
+                                                 f.btnSave.PerformClick()
+                                                 f.Close()
+                                             End Sub)
+        Using f As New frmDirectIssue(True)
+            f.ShowDialog()
+        End Using
+
+        Dim strLines() As String = File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv"))
+        Assert.Equal({"DFES,FM,ITEM1,B1,3,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P1,,"}, strLines)
+        Dim dtInvalid As DataTable = clsDBLoadRIC.LoadInvalidTransaction()
+        Assert.Equal(1, dtInvalid.Rows.Count)
+        Assert.Equal("P3", dtInvalid.Rows(0)("DBSProduct"))
+        Assert.Equal("000043", clsSettings.LoadSettings().CurrentNBRRef)
+        Assert.Contains("You are issuing more than what you have in stock. Please check quantity on hand.", UiHelper.Messages)
+    End Sub
+
+End Class
