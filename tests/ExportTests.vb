@@ -60,4 +60,73 @@ Public Class ExportTests
         Assert.Contains("You are issuing more than what you have in stock. Please check quantity on hand.", UiHelper.Messages)
     End Sub
 
+    <Fact>
+    Public Sub ReturnTakesMoreThanOnHand()
+        UiHelper.OnForm(Of frmDirectIssue)(Sub(f)
+                                                 AddLine("ITEM1", "11", "P1")
+                                                 f.btnAddItem.PerformClick()
+                                                 f.btnSave.PerformClick()
+                                                 f.Close()
+                                             End Sub)
+        Using f As New frmDirectIssue(False)
+            f.ShowDialog()
+        End Using
+        Assert.Equal({"DFES,FM,ITEM1,B1,11,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P1,,"}, File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
+    End Sub
+
+    <Fact>
+    Public Sub DirectIssueRefusesMissingAndUnknownCodesAndEmptySave()
+        UiHelper.OnForm(Of frmDirectIssue)(Sub(f)
+                                                 f.btnSave.PerformClick()
+                                                 UiHelper.OnForm(Of frmInventoryControl)(Sub(ic)
+                                                                                              TestEnvironment.Scan("ITEM1")
+                                                                                              ic.txtIssueQty.Text = "1"
+                                                                                              For Each strCodes In {",260,F1,P1", "CC9,260,F1,P1", "CC1,,F1,P1", "CC1,999,F1,P1", "CC1,260,,P1", "CC1,260,F9,P1", "CC1,260,F1,", "CC1,260,F1,P2"}
+                                                                                                  Dim strParts() As String = strCodes.Split(","c)
+                                                                                                  ic.txtCostCentre.Text = strParts(0)
+                                                                                                  ic.txtAccount.Text = strParts(1)
+                                                                                                  ic.txtFund.Text = strParts(2)
+                                                                                                  ic.txtProject.Text = strParts(3)
+                                                                                                  UiHelper.Tap(ic.btnAddItem)
+                                                                                              Next
+                                                                                              UiHelper.Tap(ic.pbExit)
+                                                                                          End Sub)
+                                                 f.btnAddItem.PerformClick()
+                                                 f.Close()
+                                             End Sub)
+        Using f As New frmDirectIssue(True)
+            f.ShowDialog()
+        End Using
+        Assert.Equal({"There is no item for this transaction. Please add at least one.", "Please enter Cost Centre.", "Invalid Cost Centre!", "Please enter Account.", "Invalid Account!", "Please enter Fund.", "Invalid Fund!", "Please enter Project.", "Invalid Project!", "Are you sure?"}, UiHelper.Messages.ToArray())
+        Assert.False(File.Exists(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
+    End Sub
+
+    Private Shared Sub StoreInvalidLine(ByVal strProject As String)
+        clsDBLoadRIC.InsertLoadRic(Guid.NewGuid(), "DFES", "FM", "ITEM1", "B1", "2", "JSMITH", "John Smith", "", "1000042", "", "", "", "", "DFES", "CC1", "260", "F1", strProject, "", "", True, Date.Now)
+    End Sub
+
+    <Fact>
+    Public Sub InvalidTransactionIsExportedOnlyOnceItsLinkIsValid()
+        StoreInvalidLine("P3")
+        StoreInvalidLine("P3")
+        Dim intRowsShown As Integer
+        UiHelper.OnForm(Of frmInvalidTransaction)(Sub(f)
+                                                        intRowsShown = DirectCast(f.dgItem.DataSource, DataTable).Rows.Count
+                                                        f.dgItem.CurrentRowIndex = 0
+                                                        f.btnProcess.PerformClick()
+                                                        TestEnvironment.Central("INSERT INTO DBSglep..ldr_acct VALUES ('DFES', 'CC1', '260', 'F1', 'P3', 'O', 'E')")
+                                                        f.btnProcess.PerformClick()
+                                                        f.dgItem.CurrentRowIndex = 0
+                                                        f.btnRemoveItem.PerformClick()
+                                                        UiHelper.Tap(f.pbExit)
+                                                    End Sub)
+        Using f As New frmInvalidTransaction
+            f.ShowDialog()
+        End Using
+        Assert.Equal(2, intRowsShown)
+        Assert.Contains("Account link is not valid!", UiHelper.Messages)
+        Assert.Equal({"DFES,FM,ITEM1,B1,2,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P3,,"}, File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
+        Assert.Equal(0, clsDBLoadRIC.LoadInvalidTransaction().Rows.Count)
+    End Sub
+
 End Class
