@@ -13,9 +13,11 @@ Public Class ExportTests
         m_strShare = TestEnvironment.NewShare()
         TestEnvironment.NewScanner()
         g_strDefaultEntity = "DFES"
+        g_strDefaultSiteID = "DFES"
         g_strRequestorID = "JSMITH"
         g_strRequestorName = "John Smith"
         g_AppSettings.PrefixNBRRef = "1"
+        g_strPrefixNBRRef = "1"
         g_AppSettings.CurrentNBRRef = "000041"
     End Sub
 
@@ -127,6 +129,95 @@ Public Class ExportTests
         Assert.Contains("Account link is not valid!", UiHelper.Messages)
         Assert.Equal({"DFES,FM,ITEM1,B1,2,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P3,,"}, File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
         Assert.Equal(0, clsDBLoadRIC.LoadInvalidTransaction().Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub ReceiptSavesOneLinePerItemToTheShare()
+        UiHelper.OnForm(Of frmReceipt)(Sub(f)
+                                             UiHelper.Tap(f.btnSave)
+                                             TestEnvironment.Scan("PO123")
+                                             UiHelper.Tap(f.btnSave)
+                                             f.txtShipTo.Text = "ST99"
+                                             UiHelper.Tap(f.btnSave)
+                                             f.txtShipTo.Text = "ST01"
+                                             UiHelper.Tap(f.btnSave)
+                                             UiHelper.OnForm(Of frmReceiptInput)(Sub(ri)
+                                                                                      TestEnvironment.Scan("ITEM1")
+                                                                                      ri.txtReceiptQty.Text = "5"
+                                                                                      UiHelper.Tap(ri.btnAddItem)
+                                                                                  End Sub)
+                                             UiHelper.Tap(f.btnAddItem)
+                                             UiHelper.Tap(f.btnSave)
+                                             f.Close()
+                                         End Sub)
+        Using f As New frmReceipt
+            f.ShowDialog()
+        End Using
+
+        Assert.Equal({"Please enter Order ID", "Please enter Ship To", "Invalid Ship To Code", "There is no Order line for this transaction. Please enter at least one.", "Are you sure want to add this item?" & vbCrLf & vbCrLf & "ItemID: ITEM1" & vbCrLf & "Desc: Hose reel" & vbCrLf & "Receipt Qty: 5", "Are you sure want to save and finish this transaction?"}, UiHelper.Messages.ToArray())
+        Dim strFields() As String = File.ReadAllLines(Path.Combine(m_strShare, "Receipt", "LoadReceipt.csv")).Single().Split(","c)
+        Assert.Equal(21, strFields.Length)
+        Assert.Equal({"DFES", "PO123", "1", "DFES", "ST01", "5", "EA", "ALL", "ITEM1", "PO"}, {strFields(0), strFields(2), strFields(3), strFields(4), strFields(5), strFields(6), strFields(7), strFields(9), strFields(18), strFields(19)})
+    End Sub
+
+    <Fact>
+    Public Sub StocktakeCountsAreAddedOrReplacedAndExportedOnDone()
+        TestEnvironment.Central("INSERT INTO DBSiplm..inventory_bin VALUES ('DFES', 'FM', 'HOSE01', 'B2', 4), ('DFES', 'FM', 'LADDER', 'B3', 1)",
+                                "INSERT INTO DBSpplm..item_stockroom VALUES ('DFES', 'FM', 'HOSE01', 'Y'), ('DFES', 'FM', 'LADDER', 'Y')",
+                                "INSERT INTO DBSpplm..item_plan VALUES ('DFES', 'HOSE01', 'Hose 30m'), ('DFES', 'LADDER', 'Ladder')",
+                                "INSERT INTO DBSpmam..item VALUES ('HOSE01', 'EA'), ('LADDER', 'EA')")
+        Dim lstCounts As New List(Of String)
+        UiHelper.OnForm(Of frmScanItems)(Sub(f)
+                                               f.cboYear.SelectedIndex = 3
+                                               f.cboMonth.SelectedIndex = 1
+                                               f.cboRow.SelectedIndex = 1
+                                               f.cboStockRoom.Text = "FM"
+                                               For Each strCount In {"HOSE01:5", "HOSE01:3:Yes", "HOSE01:2:No", "LADDER:1"}
+                                                   Dim strParts() As String = strCount.Split(":"c)
+                                                   If strParts.Length > 2 Then UiHelper.Answers.Enqueue(strParts(2))
+                                                   TestEnvironment.Scan(strParts(0))
+                                                   f.txtQuantity.Text = strParts(1)
+                                                   f.btnEnter.PerformClick()
+                                                   lstCounts.Add(TestEnvironment.Query("SELECT CountQty FROM tbStocktake WHERE ItemID='HOSE01'").Rows(0)(0).ToString())
+                                               Next
+                                               f.dgScanBarcode.CurrentRowIndex = 0
+                                               UiHelper.Tap(f.dgScanBarcode)
+                                               f.btnDelete.PerformClick()
+                                               f.btnDone.PerformClick()
+                                           End Sub)
+        Using f As New frmScanItems
+            f.ShowDialog()
+        End Using
+
+        Assert.Equal({"5", "8", "2", "2"}, lstCounts.ToArray())
+        Dim strFile As String = Directory.GetFiles(Path.Combine(m_strShare, "Stocktake"), "STOCKTAKE_*.csv").Single()
+        Dim strLine As String = File.ReadAllLines(strFile).Single()
+        Assert.Contains("HOSE01", strLine)
+        Assert.Equal(0L, TestEnvironment.Query("SELECT COUNT(*) FROM tbStocktake").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub SettingsExportTestsMapTheShareAndWriteIntoEachFolder()
+        UiHelper.OnForm(Of frmSettings)(Sub(f)
+                                              f.txtExportUNCPath.Text = Path.Combine(m_strShare, "missing")
+                                              UiHelper.Tap(f.btnExportTest)
+                                              f.txtExportUNCPath.Text = m_strShare
+                                              UiHelper.Tap(f.btnExportTest)
+                                              f.txtExportFolderLoadRic.Text = "RIC"
+                                              f.txtExportFolderReceipt.Text = "Receipt"
+                                              f.txtExportFolderStocktake.Text = "Stocktake"
+                                              UiHelper.Tap(f.btnExportContTest)
+                                              f.btnCancel.PerformClick()
+                                          End Sub)
+        Using f As New frmSettings
+            f.ShowDialog()
+        End Using
+        Assert.Equal(3, UiHelper.Messages.Count)
+        Assert.Contains("missing", UiHelper.Messages(0))
+        Assert.Equal({"Test Successfully!", "Test Successfully!"}, UiHelper.Messages.Skip(1).ToArray())
+        For Each strFolder In {"RIC", "Receipt", "Stocktake"}
+            Assert.True(File.Exists(Path.Combine(m_strShare, strFolder, "Test.txt")))
+        Next
     End Sub
 
 End Class
