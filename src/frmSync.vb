@@ -107,7 +107,7 @@ Public Class frmSync
                 Dim Exps() As String
                 Cursor.Current = Cursors.WaitCursor
                 Do Until sr.EndOfStream
-                    strBuild.AppendLine(sr.ReadLine())
+                    strBuild.Append(sr.ReadLine() & vbCrLf)
                 Loop
                 Cursor.Current = Cursors.Default
                 sr.Dispose()
