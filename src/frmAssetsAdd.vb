@@ -337,7 +337,7 @@ Public Class frmAssetsAdd
         If (m_spSuccess Is Nothing) Then
             ' The player is created on first use and reused after that. Success.wav must sit in
             ' the same folder as the executing assembly.
-            m_spSuccess = New System.Media.SoundPlayer(Path.Combine(Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase), "Success.wav"))
+            m_spSuccess = New System.Media.SoundPlayer(Path.Combine(Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetModules()(0).FullyQualifiedName), "Success.wav"))
         End If
         m_spSuccess.Play()
     End Sub

@@ -208,7 +208,7 @@ Public Class frmAssetsEdit
             ' The sound file is looked for next to the executing assembly. The player is made once
             ' and reused.
             m_spSuccess = New System.Media.SoundPlayer(IO.Path.Combine(IO.Path.GetDirectoryName( _
-                                                                       System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), "Success.wav"))
+                                                                       System.Reflection.Assembly.GetExecutingAssembly.GetModules()(0).FullyQualifiedName), "Success.wav"))
         End If
 
         m_spSuccess.Play()

@@ -443,7 +443,7 @@ Public Class frmAssetsLookup
         If m_spSuccess Is Nothing Then
             ' Created once and reused; Success.wav must sit in the same folder as the executing
             ' assembly.
-            m_spSuccess = New SoundPlayer(Path.Combine(Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetName().CodeBase), "Success.wav"))
+            m_spSuccess = New SoundPlayer(Path.Combine(Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetModules()(0).FullyQualifiedName), "Success.wav"))
         End If
         m_spSuccess.Play()
     End Sub

@@ -150,7 +150,7 @@ Public Class frmAssignRFIDTag
                 New SoundPlayer( _
                     Path.Combine( _
                         Path.GetDirectoryName( _
-                             System.Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase), _
+                             System.Reflection.Assembly.GetExecutingAssembly.GetModules()(0).FullyQualifiedName), _
                              "Success.wav"))
         End If
 

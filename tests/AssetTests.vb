@@ -1,0 +1,126 @@
+<Collection("UI")>
+Public Class AssetTests
+
+    Private ReadOnly m_strTags As String
+
+    Public Sub New()
+        TestEnvironment.NewDatabase()
+        TestEnvironment.NewShare()
+        TestEnvironment.NewScanner()
+        Directory.CreateDirectory(g_strDeviceAssetDir)
+        For Each strSQL In {"INSERT INTO tbAssetStatus VALUES ('S1', 'In service'), ('S2', 'Retired')",
+                            "INSERT INTO tbAssetWorkArea VALUES ('W1', 'Station'), ('W2', 'Depot')",
+                            "INSERT INTO tbAssetCriticalFactor VALUES ('C1', 'High')",
+                            "INSERT INTO tbAssetCostCenter VALUES ('CC1', 'Fleet')",
+                            "INSERT INTO tbAssetCode VALUES ('AC1', 'Pump')",
+                            "INSERT INTO tbAssetLocation VALUES ('LOC1')",
+                            "INSERT INTO tbAssetGroupCode VALUES ('G1', 'Plant')",
+                            "INSERT INTO tbAssetManufacturer VALUES ('M1', 'Maker')",
+                            "INSERT INTO tbAssetModel VALUES ('M1', 'MD1', 'Model one')",
+                            "INSERT INTO tbAssetWorkGroup VALUES ('WG1')",
+                            "INSERT INTO tbAsset (AssetNo, AssetType, AssetShortDescription, AssetStatusNo, WorkAreaNo, RFIDNo) VALUES ('A000', 'E', 'Parent pump', 'S1', 'W1', 'E00000000000000000000001')"}
+            TestEnvironment.Query(strSQL)
+        Next
+        m_strTags = Path.Combine(Environment.CurrentDirectory, "tags.txt")
+        File.WriteAllText(m_strTags, "")
+        Environment.SetEnvironmentVariable("RFID_TAG_FILE", m_strTags)
+        g_blnRFIDEnableAssignTag = True
+    End Sub
+
+    ''' <summary>
+    ''' One trigger pull reading the tag, given time for the screen and the reader to act.
+    ''' </summary>
+    Private Sub Pull(ByVal strTagID As String)
+        UiHelper.Pump(400)
+        File.AppendAllText(m_strTags, strTagID & vbLf)
+        UiHelper.Pump(800)
+    End Sub
+
+    <Fact>
+    Public Sub NewAssetRewritesADefaultTagAndIsSavedAndExported()
+        Dim strRewritten As String = Nothing
+        Dim strAfterIgnored As String = Nothing
+        Dim strReadBack As String = Nothing
+        UiHelper.OnForm(Of frmAssetsMenu)(Sub(f)
+                                                f.btnNewAsset.PerformClick()
+                                                UiHelper.Tap(f.pbExit)
+                                            End Sub)
+        UiHelper.OnForm(Of frmAssetsAdd)(Sub(f)
+                                               UiHelper.WaitFor(Function() f.cboStatus.Items.Count > 0)
+                                               f.btnSave.PerformClick()
+                                               Pull(g_strRFIDDefaultTag)
+                                               strRewritten = f.txtRFIDNo.Text
+                                               f.txtRFIDNo.Text = ""
+                                               Pull(g_strRFIDIgnoreTag)
+                                               strAfterIgnored = f.txtRFIDNo.Text
+                                               Pull(g_strRFIDDefaultTag)
+                                               strReadBack = f.txtRFIDNo.Text
+                                               f.txtAssetNo.Text = "A000"
+                                               f.btnSave.PerformClick()
+                                               f.txtAssetNo.Text = "A001"
+                                               f.btnSave.PerformClick()
+                                               f.cboStatus.SelectedValue = "S1"
+                                               f.cboWorkArea.SelectedValue = "W1"
+                                               f.cboCritcalFactor.SelectedValue = "C1"
+                                               f.cboCostCenter.SelectedValue = "CC1"
+                                               UiHelper.OnForm(Of frmAssetsLocation)(Sub(l)
+                                                                                         UiHelper.Tap(l.btnSearch)
+                                                                                         l.dgItem.CurrentRowIndex = 0
+                                                                                         l.btnSelect.PerformClick()
+                                                                                     End Sub)
+                                               f.btnInputLocation.PerformClick()
+                                               UiHelper.OnForm(Of frmAssetsLookup)(Sub(l)
+                                                                                       l.txtAssetNo.Text = "A000"
+                                                                                       UiHelper.Tap(l.btnSearch)
+                                                                                       l.dgItem.CurrentRowIndex = 0
+                                                                                       l.btnSelect.PerformClick()
+                                                                                   End Sub)
+                                               f.btnInputParentAssetNo.PerformClick()
+                                               f.btnSave.PerformClick()
+                                               If f.DialogResult = DialogResult.None Then UiHelper.Tap(f.pbExit)
+                                           End Sub)
+        Using f As New frmAssetsMenu
+            f.ShowDialog()
+        End Using
+
+        Assert.Matches("^E\d{17}000000$", strRewritten)
+        Assert.Equal("", strAfterIgnored)
+        Assert.Equal(strRewritten, strReadBack)
+        Assert.Equal({"Please enter Asset No!", "This Asset No already exists in the database!", "Please select Asset Status!", "Saved Successfully!"}, UiHelper.Messages.ToArray())
+        Dim dr As DataRow = TestEnvironment.Query("SELECT * FROM tbAsset WHERE AssetNo='A001'").Rows(0)
+        Assert.Equal({"S1", "W1", "LOC1", "A000", strRewritten}, {dr("AssetStatusNo"), dr("WorkAreaNo"), dr("AssetLocationNo"), dr("ParentAssetNo"), dr("RFIDNo")})
+        Dim strLine As String = File.ReadAllLines(Path.Combine(g_strDeviceAssetDir, "AssetAdd.csv")).Single()
+        Assert.StartsWith("A001,E,,,S1,W1,C1,CC1,", strLine)
+        Assert.EndsWith("," & strRewritten, strLine)
+    End Sub
+
+    <Fact>
+    Public Sub LookupByTagThenEditSavesAndExports()
+        UiHelper.OnForm(Of frmAssetsMenu)(Sub(f)
+                                                f.btnLookupEditAsset.PerformClick()
+                                                UiHelper.Tap(f.pbExit)
+                                            End Sub)
+        UiHelper.OnForm(Of frmAssetsLookup)(Sub(f)
+                                                  Pull("E00000000000000000000001")
+                                                  UiHelper.OnForm(Of frmAssetsEdit)(Sub(ed)
+                                                                                        ed.cboStatus.SelectedValue = "S2"
+                                                                                        ed.cboWorkArea.SelectedValue = "W2"
+                                                                                        Pull("E00000000000000000000002")
+                                                                                        ed.btnSave.PerformClick()
+                                                                                        If ed.DialogResult = DialogResult.None Then UiHelper.Tap(ed.pbExit)
+                                                                                    End Sub)
+                                                  f.dgItem.CurrentRowIndex = 0
+                                                  f.btnSelect.PerformClick()
+                                                  f.btnCancel.PerformClick()
+                                              End Sub)
+        Using f As New frmAssetsMenu
+            f.ShowDialog()
+        End Using
+
+        Assert.Equal({"Saved Successfully!"}, UiHelper.Messages.ToArray())
+        Dim dr As DataRow = TestEnvironment.Query("SELECT * FROM tbAsset WHERE AssetNo='A000'").Rows(0)
+        Assert.Equal({"S2", "W2", "E00000000000000000000002"}, {dr("AssetStatusNo"), dr("WorkAreaNo"), dr("RFIDNo")})
+        Assert.Equal({"A000,S2,W2,,,E00000000000000000000002"}, File.ReadAllLines(Path.Combine(g_strDeviceAssetDir, "AssetEdit.csv")))
+    End Sub
+
+End Class
