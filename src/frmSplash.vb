@@ -24,6 +24,11 @@ Public Class frmSplash
         Finally
             Cursor.Current = Cursors.Default
         End Try
+        ' The update check closes itself when there is no newer version.
+        lblStatus.Text = "Checking for updates..."
+        Using f As New frmUpdateApp(True)
+            f.ShowDialog()
+        End Using
         Me.Close()
     End Sub
 

@@ -179,12 +179,10 @@ Public Class frmUpdateApp
             Dim dtLastModified As DateTime = m_resp.LastModified
             If dtLastModified > g_AppSettings.SoftwareUpdateDate Then
                 SetStatus("There is an update available. " & vbNewLine & "Do you want to update it?")
-                Application.DoEvents()
 
                 EnableUpdateButton(True)
             Else
                 SetStatus("There are no updates available")
-                Application.DoEvents()
                 If m_blnAutoCloseForm Then
                     CloseForm()
                 End If

@@ -4,6 +4,8 @@
 ''' </summary>
 Public Module TestEnvironment
 
+    Private s_UpdateServer As UpdateServer
+
     Public Function NewFolder() As String
         Dim strFolder As String = Path.Combine(Path.GetTempPath(), "fem-" & Guid.NewGuid().ToString("N"))
         Directory.CreateDirectory(strFolder)
@@ -16,6 +18,12 @@ Public Module TestEnvironment
         g_strDeviceAssetDir = strFolder & "/Asset"
         g_strDeviceRFIDTagDir = strFolder & "/RFIDTag"
         g_tmrSyncDetect = New Timer With {.Interval = 5000}
+        ' The start's update check finds no newer version and closes by itself. The program checks
+        ' once a run and leaves each response open, so the tests lift the connection limit.
+        Net.ServicePointManager.DefaultConnectionLimit = 1000
+        If s_UpdateServer Is Nothing Then s_UpdateServer = New UpdateServer(New Date(2000, 1, 1))
+        g_AppSettings.SoftwareUpdateURL = s_UpdateServer.Url
+        g_AppSettings.SoftwareUpdateDate = New Date(2001, 1, 1)
         UiHelper.Reset()
         Return strFolder
     End Function

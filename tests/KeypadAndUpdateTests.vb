@@ -1,0 +1,87 @@
+Imports System.Reflection
+
+<Collection("UI")>
+Public Class KeypadAndUpdateTests
+
+    ''' <summary>
+    ''' A tap on a keypad key, after the button's 100 ms grouping window.
+    ''' </summary>
+    Private Shared Sub Press(ByVal pad As Keypad, ByVal strKey As String)
+        UiHelper.Pump(120)
+        Dim btn As KeypadButton = pad.Controls.OfType(Of KeypadButton)().Single(Function(b) b.TextLarge = strKey)
+        GetType(Control).GetMethod("OnMouseUp", BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(btn, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 1, 1, 0)})
+    End Sub
+
+    <Fact>
+    Public Sub KeypadTypesLettersByRepeatedPressesAndDigitsIntoNumericInputs()
+        TestEnvironment.NewFolder()
+        Dim lstEvents As New List(Of String)
+        Dim strText As String = Nothing
+        Dim strDigits As String = Nothing
+        Dim strFull As String = Nothing
+        UiHelper.OnForm(Of frmKeyPad)(Sub(f)
+                                            AddHandler f.ucKeypad.Accept, Sub() lstEvents.Add("Accept")
+                                            AddHandler f.ucKeypad.Cancel, Sub() lstEvents.Add("Cancel")
+                                            ' "cab": 2 three times, 2 once after the pause, 2 twice.
+                                            For Each strKey In {"2", "2", "2"}
+                                                Press(f.ucKeypad, strKey)
+                                            Next
+                                            UiHelper.Pump(1000)
+                                            Press(f.ucKeypad, "2")
+                                            Press(f.ucKeypad, "3")
+                                            Press(f.ucKeypad, "Del")
+                                            Press(f.ucKeypad, "2")
+                                            Press(f.ucKeypad, "2")
+                                            Press(f.ucKeypad, "OK")
+                                            strText = f.ucKeypadTextbox.Text
+
+                                            Dim txtNumber As New KeypadTextbox With {.Numeric = True, .MaxLength = 3}
+                                            f.Controls.Add(txtNumber)
+                                            f.ucKeypad.RegisterTextbox(txtNumber)
+                                            UiHelper.Tap(txtNumber)
+                                            For Each strKey In {"4", "4", "0", "Del", "7", "9"}
+                                                Press(f.ucKeypad, strKey)
+                                            Next
+                                            strDigits = txtNumber.Text
+                                            Assert.True(txtNumber.Active)
+                                            Assert.False(f.ucKeypadTextbox.Active)
+                                            Press(f.ucKeypad, "1")
+                                            strFull = txtNumber.Text
+                                            Press(f.ucKeypad, "Cancel")
+                                            f.Close()
+                                        End Sub)
+        Using f As New frmKeyPad
+            f.ShowDialog()
+        End Using
+        Assert.Equal("cab", strText)
+        Assert.Equal("447", strDigits.Substring(0, 3))
+        Assert.Equal("447", strFull)
+        Assert.Equal({"Accept", "Cancel"}, lstEvents.ToArray())
+    End Sub
+
+    <Fact>
+    Public Sub UpdateCheckOffersANewerFileAndClosesItselfOtherwise()
+        TestEnvironment.NewFolder()
+        Using server As New UpdateServer(New Date(2030, 1, 1))
+            g_AppSettings.SoftwareUpdateURL = server.Url
+            g_AppSettings.SoftwareUpdateDate = New Date(2020, 1, 1)
+            Dim blnOffered As Boolean
+            UiHelper.OnForm(Of frmUpdateApp)(Sub(f)
+                                                   blnOffered = UiHelper.WaitFor(Function() f.btnUpdate.Visible, 15000)
+                                                   f.btnCancel.PerformClick()
+                                               End Sub)
+            Using f As New frmUpdateApp(True)
+                Assert.Equal(DialogResult.Cancel, f.ShowDialog())
+            End Using
+            Assert.True(blnOffered)
+
+            server.LastModified = New Date(2010, 1, 1)
+            Using f As New frmUpdateApp(True)
+                f.ShowDialog()
+                Assert.False(f.btnUpdate.Visible)
+            End Using
+        End Using
+        Assert.Empty(UiHelper.Messages)
+    End Sub
+
+End Class
