@@ -123,4 +123,28 @@ Public Class AssetTests
         Assert.Equal({"A000,S2,W2,,,E00000000000000000000002"}, File.ReadAllLines(Path.Combine(g_strDeviceAssetDir, "AssetEdit.csv")))
     End Sub
 
+    <Fact>
+    Public Sub AssignRFIDTagOpenedDirectlyLooksUpSavesAndExportsTags()
+        Directory.CreateDirectory(g_strDeviceRFIDTagDir)
+        Dim strUnknown As String = Nothing
+        Dim strFound As String = Nothing
+        UiHelper.OnForm(Of frmAssignRFIDTag)(Sub(f)
+                                                   Pull("E00000000000000000000009")
+                                                   strUnknown = f.lblMsg.Text
+                                                   f.txtItemDesc.Text = "Pump hose"
+                                                   f.btnSave.PerformClick()
+                                                   Pull("E00000000000000000000009")
+                                                   strFound = f.txtItemDesc.Text
+                                                   f.btnExport.PerformClick()
+                                                   f.btnClose.PerformClick()
+                                               End Sub)
+        Using f As New frmAssignRFIDTag
+            f.ShowDialog()
+        End Using
+        Assert.StartsWith("Tag ID not found in database.", strUnknown)
+        Assert.Equal("Pump hose", strFound)
+        Dim strFile As String = Directory.GetFiles(g_strDeviceRFIDTagDir, "RFIDTag_*.csv").Single()
+        Assert.Equal({"""TagID"",""ItemDescription""", """E00000000000000000000009"",""Pump hose"""}, File.ReadAllLines(strFile))
+    End Sub
+
 End Class
