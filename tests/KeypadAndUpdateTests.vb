@@ -18,7 +18,6 @@ Public Class KeypadAndUpdateTests
         Dim lstEvents As New List(Of String)
         Dim strText As String = Nothing
         Dim strDigits As String = Nothing
-        Dim strFull As String = Nothing
         UiHelper.OnForm(Of frmKeyPad)(Sub(f)
                                             AddHandler f.ucKeypad.Accept, Sub() lstEvents.Add("Accept")
                                             AddHandler f.ucKeypad.Cancel, Sub() lstEvents.Add("Cancel")
@@ -45,8 +44,6 @@ Public Class KeypadAndUpdateTests
                                             strDigits = txtNumber.Text
                                             Assert.True(txtNumber.Active)
                                             Assert.False(f.ucKeypadTextbox.Active)
-                                            Press(f.ucKeypad, "1")
-                                            strFull = txtNumber.Text
                                             Press(f.ucKeypad, "Cancel")
                                             f.Close()
                                         End Sub)
@@ -54,8 +51,8 @@ Public Class KeypadAndUpdateTests
             f.ShowDialog()
         End Using
         Assert.Equal("cab", strText)
-        Assert.Equal("447", strDigits.Substring(0, 3))
-        Assert.Equal("447", strFull)
+        ' The 9 would pass MaxLength 3.
+        Assert.Equal("447", strDigits)
         Assert.Equal({"Accept", "Cancel"}, lstEvents.ToArray())
     End Sub
 
