@@ -13,8 +13,6 @@ Namespace System.Data.SqlServerCe
         None = 0
         Updatable = 1
         Scrollable = 2
-        Sensitive = 4
-        Insensitive = 8
     End Enum
 
     Public Class SqlCeError
@@ -128,12 +126,6 @@ Namespace System.Data.SqlServerCe
             Inner.Close()
         End Sub
 
-        Public ReadOnly Property State As ConnectionState
-            Get
-                Return Inner.State
-            End Get
-        End Property
-
         Public Function CreateCommand() As SqlCeCommand
             Return New SqlCeCommand(Nothing, Me)
         End Function
@@ -172,7 +164,6 @@ Namespace System.Data.SqlServerCe
         Public ParameterName As String
         Public Value As Object
         Public SqlDbType As SqlDbType = SqlDbType.NVarChar
-        Public Size As Integer
         Public Sub New()
         End Sub
         Public Sub New(ByVal strName As String, ByVal objValue As Object)
@@ -194,10 +185,11 @@ Namespace System.Data.SqlServerCe
         Public Overloads Function Add(ByVal strName As String, ByVal dbType As SqlDbType) As SqlCeParameter
             Return Add(New SqlCeParameter(strName, dbType))
         End Function
+        ''' <summary>
+        ''' SQLite keeps text of any length, so the size is not needed.
+        ''' </summary>
         Public Overloads Function Add(ByVal strName As String, ByVal dbType As SqlDbType, ByVal intSize As Integer) As SqlCeParameter
-            Dim objParameter As SqlCeParameter = Add(New SqlCeParameter(strName, dbType))
-            objParameter.Size = intSize
-            Return objParameter
+            Return Add(New SqlCeParameter(strName, dbType))
         End Function
         Public Function AddWithValue(ByVal strName As String, ByVal objValue As Object) As SqlCeParameter
             Return Add(New SqlCeParameter(strName, objValue))
@@ -306,16 +298,6 @@ Namespace System.Data.SqlServerCe
                 Return m_Inner.GetValue(intOrdinal)
             End Get
         End Property
-        Default Public ReadOnly Property Item(ByVal strName As String) As Object
-            Get
-                Return m_Inner.GetValue(m_Inner.GetOrdinal(strName))
-            End Get
-        End Property
-        Public ReadOnly Property FieldCount As Integer
-            Get
-                Return m_Inner.FieldCount
-            End Get
-        End Property
         Public Sub Close()
             m_Inner.Close()
         End Sub
@@ -391,11 +373,6 @@ Namespace System.Data.SqlServerCe
             m_Command = cmd
             m_Table = dt
         End Sub
-        Public ReadOnly Property FieldCount As Integer
-            Get
-                Return m_Table.Columns.Count
-            End Get
-        End Property
         Public Function CreateRecord() As SqlCeUpdatableRecord
             Return New SqlCeUpdatableRecord(m_Table.Columns.Count)
         End Function

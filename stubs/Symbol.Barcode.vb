@@ -137,7 +137,7 @@ Namespace Symbol.Barcode
             Try
                 Using fs As New FileStream(strFile, FileMode.Open, FileAccess.Read, FileShare.ReadWrite Or FileShare.Delete)
                     Using sr As New StreamReader(fs)
-                        Return sr.ReadToEnd().Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None).Take(Integer.MaxValue).ToArray()
+                        Return sr.ReadToEnd().Split(New String() {vbCrLf, vbLf}, StringSplitOptions.None)
                     End Using
                 End Using
             Catch ex As IOException

@@ -177,8 +177,8 @@ Namespace Symbol.RFID3
         ''' </summary>
         Private Shared ReadOnly s_Rewrites As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
 
-        Public ReadOnly HostName As String
-        Public ReadOnly Port As UInteger
+        Private ReadOnly m_strHostName As String
+        Private ReadOnly m_uintPort As UInteger
         Public ReadOnly Config As ReaderConfig
         Public ReadOnly Events As ReaderEvents
         Public ReadOnly Actions As ReaderActions
@@ -191,8 +191,8 @@ Namespace Symbol.RFID3
         Private m_intLinesSeen As Integer
 
         Public Sub New(ByVal strHostName As String, ByVal uintPort As UInteger, ByVal intTimeout As Integer)
-            HostName = strHostName
-            Port = uintPort
+            m_strHostName = strHostName
+            m_uintPort = uintPort
             Config = New ReaderConfig(Me)
             Events = New ReaderEvents
             Actions = New ReaderActions(Me)
@@ -205,7 +205,7 @@ Namespace Symbol.RFID3
         End Property
 
         Public Sub Connect()
-            If String.IsNullOrEmpty(HostName) OrElse Port = 0 Then Throw New OperationFailureException("Connect failed: no host or port")
+            If String.IsNullOrEmpty(m_strHostName) OrElse m_uintPort = 0 Then Throw New OperationFailureException("Connect failed: no host or port")
             m_blnConnected = True
         End Sub
 
@@ -347,10 +347,10 @@ End Namespace
 Namespace Symbol.RFID3.Config
 
     ''' <summary>
-    ''' The reader's configuration namespace; the forms import it but the stand-in keeps its
-    ''' antenna settings on Antennas.Config.
+    ''' The reader's configuration namespace, which frmAssetsAdd imports; the stand-in keeps its
+    ''' antenna settings on Antennas.Config, so this namespace holds only this marker.
     ''' </summary>
-    Public Class ReaderCapabilities
+    Public Class ConfigNamespace
     End Class
 
 End Namespace
