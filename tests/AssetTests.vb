@@ -33,7 +33,7 @@ Public Class AssetTests
     Private Sub Pull(ByVal strTagID As String)
         UiHelper.Pump(400)
         File.AppendAllText(m_strTags, strTagID & vbLf)
-        UiHelper.Pump(800)
+        UiHelper.Pump(1200)
     End Sub
 
     <Fact>

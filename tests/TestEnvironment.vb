@@ -120,7 +120,7 @@ Public Module TestEnvironment
     Public Sub Scan(ByVal strBarcode As String)
         UiHelper.Pump(400)
         File.AppendAllText(Environment.GetEnvironmentVariable("SCANNER_FILE"), strBarcode & vbLf)
-        UiHelper.Pump(600)
+        UiHelper.Pump(1000)
     End Sub
 
     Public Function Query(ByVal strSQL As String) As DataTable
