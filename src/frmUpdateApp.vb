@@ -125,7 +125,7 @@ Public Class frmUpdateApp
     End Sub
     Private Sub EnableUpdateButton(ByVal blnEnable As Boolean)
         m_EnableButton = blnEnable
-        btnUpdate.Invoke(New System.EventHandler(AddressOf EnableUpdateButton))
+        Me.Invoke(New System.EventHandler(AddressOf EnableUpdateButton))
     End Sub
 
     Private Sub CheckUpdate()

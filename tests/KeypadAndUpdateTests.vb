@@ -62,23 +62,29 @@ Public Class KeypadAndUpdateTests
         Using server As New UpdateServer(New Date(2030, 1, 1))
             g_AppSettings.SoftwareUpdateURL = server.Url
             g_AppSettings.SoftwareUpdateDate = New Date(2020, 1, 1)
-            Dim blnOffered As Boolean
-            UiHelper.OnForm(Of frmUpdateApp)(Sub(f)
-                                                   blnOffered = UiHelper.WaitFor(Function() f.btnUpdate.Visible, 15000)
-                                                   f.btnCancel.PerformClick()
-                                               End Sub)
+            ' Shown without a modal loop, so that no wait here runs inside one of the screen's own
+            ' Invoke calls, which pump messages.
             Using f As New frmUpdateApp(True)
-                Assert.Equal(DialogResult.Cancel, f.ShowDialog())
+                f.Show()
+                Assert.True(UiHelper.WaitFor(Function() f.btnUpdate.Visible, 15000))
+                ' A button made on another thread never gets its clicks, and pressing it hangs.
+                Assert.False(f.btnUpdate.InvokeRequired)
+                ' The download is refused, so the update never reaches the CAB launch.
+                server.StatusCode = 500
+                f.btnUpdate.PerformClick()
+                UiHelper.WaitFor(Function() UiHelper.Messages.Count > 0, 15000)
             End Using
-            Assert.True(blnOffered)
+            Assert.Equal(2, server.Requests)
+            Assert.Equal({"The remote server returned an error: (500) Internal Server Error."}, UiHelper.Messages.ToArray())
 
+            server.StatusCode = 200
             server.LastModified = New Date(2010, 1, 1)
             Using f As New frmUpdateApp(True)
                 f.ShowDialog()
                 Assert.False(f.btnUpdate.Visible)
             End Using
         End Using
-        Assert.Empty(UiHelper.Messages)
+        Assert.Equal(1, UiHelper.Messages.Count)
     End Sub
 
 End Class

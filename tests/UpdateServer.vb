@@ -9,6 +9,8 @@ Public Class UpdateServer
     Private ReadOnly m_Listener As New HttpListener
     Public ReadOnly Url As String
     Public LastModified As Date
+    Public StatusCode As Integer = 200
+    Public Requests As Integer
 
     Public Sub New(ByVal dtLastModified As Date)
         LastModified = dtLastModified
@@ -27,6 +29,8 @@ Public Class UpdateServer
         Try
             Dim ctx As HttpListenerContext = m_Listener.EndGetContext(ar)
             m_Listener.BeginGetContext(AddressOf Serve, Nothing)
+            Threading.Interlocked.Increment(Requests)
+            ctx.Response.StatusCode = StatusCode
             Dim bytBody As Byte() = Text.Encoding.ASCII.GetBytes("CAB")
             ctx.Response.AddHeader("Last-Modified", LastModified.ToUniversalTime().ToString("R"))
             ctx.Response.ContentLength64 = bytBody.Length
