@@ -77,9 +77,11 @@ Public Class frmDirectIssue
         Try
             Dim sbLine As New StringBuilder
             For Each objLoadRic As clsLoadRic In g_listLoadRic.Items
+                ' A return leaves as a negative issue.
+                Dim strQty As String = If(m_blnIsDirectIssue, objLoadRic.IssuesQty, "-" & objLoadRic.IssuesQty)
                 If objLoadRic.IsSynced Then
                     clsDBLoadRIC.InsertLoadRic(Guid.NewGuid(), objLoadRic.SiteID, objLoadRic.StockRoomID, objLoadRic.ItemID, _
-                        objLoadRic.BinID, objLoadRic.IssuesQty, objLoadRic.RequesterID, objLoadRic.RequesterName, _
+                        objLoadRic.BinID, strQty, objLoadRic.RequesterID, objLoadRic.RequesterName, _
                         objLoadRic.ShiftID, objLoadRic.ReferenceNBR, objLoadRic.ProjectEntityID, objLoadRic.ProjectID, _
                         objLoadRic.ComponentID, objLoadRic.CostElementID, objLoadRic.LDREntityID, objLoadRic.DBSDivison, _
                         objLoadRic.DBSAccount, objLoadRic.DBSDepartment, objLoadRic.DBSProduct, objLoadRic.DBSProject, _
@@ -90,7 +92,7 @@ Public Class frmDirectIssue
                     strLine += objLoadRic.StockRoomID & ","
                     strLine += objLoadRic.ItemID & ","
                     strLine += objLoadRic.BinID & ","
-                    strLine += objLoadRic.IssuesQty & ","
+                    strLine += strQty & ","
                     strLine += objLoadRic.RequesterID & ","
                     strLine += objLoadRic.RequesterName & ","
                     strLine += objLoadRic.ShiftID & ","
