@@ -69,7 +69,7 @@ Public Class frmAssetsLocation
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         ' No current row (no search yet or no matches), so nothing is chosen.
-        If dgItem.CurrentRowIndex < 0 Then Exit Sub
+        If dgItem.CurrentRowIndex < 0 OrElse dgItem.BindingContext(dgItem.DataSource).Count = 0 Then Exit Sub
         Try
             ' Column 0 is the grid's only column, AssetLocationNo.
             m_strAssetLocationNo = dgItem.Item(dgItem.CurrentRowIndex, 0).ToString

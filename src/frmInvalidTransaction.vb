@@ -21,9 +21,9 @@ Public Class frmInvalidTransaction
         End Try
     End Sub
     Private Sub btnRemoveItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveItem.Click
-        ' CurrentRowIndex is -1 when no row is selected.
+        ' CurrentRowIndex is -1 when no row is selected; an empty grid has no row either.
         Dim i As Integer = dgItem.CurrentRowIndex
-        If i >= 0 Then
+        If i >= 0 AndAlso dgItem.BindingContext(dgItem.DataSource).Count > 0 Then
             Try
                 ' Indices follow the order of GridColumnStyles in the designer, not the DataTable:
                 ' 0 is the hidden RecordNo, 3 ItemID, 4 BinID, 9 DBSDivison, 10 DBSAccount, 11
@@ -43,7 +43,7 @@ Public Class frmInvalidTransaction
                     clsDBLoadRIC.DeleteTran(gGUID)
                     'delete the current transaction
                     Dim dt As DataTable = dgItem.DataSource
-                    dt.Rows(i).Delete()
+                    dt.Rows.RemoveAt(i)
                     dgItem.Refresh()
                 End If
 
@@ -54,7 +54,7 @@ Public Class frmInvalidTransaction
     End Sub
     Private Sub btnProcess_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProcess.Click
         Dim i As Integer = dgItem.CurrentRowIndex
-        If i < 0 Then
+        If i < 0 OrElse dgItem.BindingContext(dgItem.DataSource).Count = 0 Then
             MessageBox.Show("Please select one item row", "Warning")
             Exit Sub
         End If

@@ -317,8 +317,8 @@ Public Class frmItems
     End Sub
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
-        ' A CurrentRowIndex of -1 means no row is selected, for example when the grid is empty.
-        If Me.dgItem.CurrentRowIndex < 0 Then Exit Sub
+        ' A CurrentRowIndex of -1 or an empty grid means no row is selected.
+        If Me.dgItem.CurrentRowIndex < 0 OrElse Me.dgItem.BindingContext(Me.dgItem.DataSource).Count = 0 Then Exit Sub
 
         Try
             ' Cells are read by position 0 to 6, so this order must match the column styles added

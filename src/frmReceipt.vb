@@ -261,7 +261,7 @@ Public Class frmReceipt
     Private Sub btnRemoveItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemoveItem.Click
         Dim strItemID, strItemDesc As String
         Dim intSelectedIndex As Integer = dgItem.CurrentRowIndex
-        If intSelectedIndex < 0 Then
+        If intSelectedIndex < 0 OrElse dgItem.BindingContext(dgItem.DataSource).Count = 0 Then
             Exit Sub
         End If
         Try

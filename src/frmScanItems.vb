@@ -638,7 +638,7 @@ Public Class frmScanItems
         Try
             m_intIndex = dgScanBarcode.CurrentRowIndex
 
-            If m_intIndex = -1 Then Exit Sub
+            If m_intIndex = -1 OrElse dgScanBarcode.BindingContext(dgScanBarcode.DataSource).Count = 0 Then Exit Sub
 
             ' Column indexes follow the grid's column styles (ID, BinID, ItemID, Quantity,
             ' Description), not the DataTable's column order. ID has width 0, so it stays hidden

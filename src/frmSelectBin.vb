@@ -103,8 +103,8 @@ Public Class frmSelectBin
     End Sub
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
-        ' CurrentRowIndex is -1 when the grid has no current row, so the form stays open.
-        If (Me.dgItem.CurrentRowIndex < 0) Then
+        ' With no current row (CurrentRowIndex -1) or an empty grid, the form stays open.
+        If (Me.dgItem.CurrentRowIndex < 0 OrElse Me.dgItem.BindingContext(Me.dgItem.DataSource).Count = 0) Then
             Exit Sub
         Else
             Try

@@ -78,7 +78,7 @@ Public Class frmShipTos
 
     Private Sub btnSelect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSelect.Click
         ' With no current row (e.g. an empty result), the dialog stays open.
-        If dgShipTo.CurrentRowIndex < 0 Then Exit Sub
+        If dgShipTo.CurrentRowIndex < 0 OrElse dgShipTo.BindingContext(dgShipTo.DataSource).Count = 0 Then Exit Sub
 
         Try
             ' Cells 0 and 1 must remain code then description.

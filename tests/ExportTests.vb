@@ -67,13 +67,17 @@ Public Class ExportTests
         UiHelper.OnForm(Of frmDirectIssue)(Sub(f)
                                                  AddLine("ITEM1", "11", "P1")
                                                  f.btnAddItem.PerformClick()
+                                                 AddLine("ITEM1", "2", "P3")
+                                                 f.btnAddItem.PerformClick()
                                                  f.btnSave.PerformClick()
                                                  f.Close()
                                              End Sub)
         Using f As New frmDirectIssue(False)
             f.ShowDialog()
         End Using
-        Assert.Equal({"DFES,FM,ITEM1,B1,11,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P1,,"}, File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
+        ' A return leaves as a negative issue, to the share and to the invalid transactions alike.
+        Assert.Equal({"DFES,FM,ITEM1,B1,-11,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P1,,"}, File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
+        Assert.Equal("-2", clsDBLoadRIC.LoadInvalidTransaction().Rows(0)("IssuesQty"))
     End Sub
 
     <Fact>
@@ -112,21 +116,27 @@ Public Class ExportTests
         StoreInvalidLine("P3")
         StoreInvalidLine("P3")
         Dim intRowsShown As Integer
+        Dim intRowsLeft As Integer = -1
         UiHelper.OnForm(Of frmInvalidTransaction)(Sub(f)
                                                         intRowsShown = DirectCast(f.dgItem.DataSource, DataTable).Rows.Count
                                                         f.dgItem.CurrentRowIndex = 0
                                                         f.btnProcess.PerformClick()
-                                                        TestEnvironment.Central("INSERT INTO DBSglep..ldr_acct VALUES ('DFES', 'CC1', '260', 'F1', 'P3', 'O', 'E')")
-                                                        f.btnProcess.PerformClick()
-                                                        f.dgItem.CurrentRowIndex = 0
                                                         f.btnRemoveItem.PerformClick()
+                                                        TestEnvironment.Central("INSERT INTO DBSglep..ldr_acct VALUES ('DFES', 'CC1', '260', 'F1', 'P3', 'O', 'E')")
+                                                        f.dgItem.CurrentRowIndex = 0
+                                                        f.btnProcess.PerformClick()
+                                                        intRowsLeft = f.dgItem.BindingContext(f.dgItem.DataSource).Count
+                                                        ' An empty list has no row to process.
+                                                        f.btnProcess.PerformClick()
                                                         UiHelper.Tap(f.pbExit)
                                                     End Sub)
         Using f As New frmInvalidTransaction
             f.ShowDialog()
         End Using
         Assert.Equal(2, intRowsShown)
+        Assert.Equal(0, intRowsLeft)
         Assert.Contains("Account link is not valid!", UiHelper.Messages)
+        Assert.Equal("Please select one item row", UiHelper.Messages(UiHelper.Messages.Count - 2))
         Assert.Equal({"DFES,FM,ITEM1,B1,2,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P3,,"}, File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
         Assert.Equal(0, clsDBLoadRIC.LoadInvalidTransaction().Rows.Count)
     End Sub
