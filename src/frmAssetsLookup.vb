@@ -148,7 +148,7 @@ Public Class frmAssetsLookup
     End Sub
 
     Private Sub btnSelect_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSelect.Click
-        If dgItem.CurrentRowIndex < 0 Then
+        If dgItem.CurrentRowIndex < 0 OrElse dgItem.BindingContext(dgItem.DataSource).Count = 0 Then
             Exit Sub
         End If
 
@@ -179,6 +179,7 @@ Public Class frmAssetsLookup
 
                 If g_blnRFIDEnableAssignTag Then
                     Call EnableRFIDReader()
+                    Call StartReading()
                 End If
             End If
         Catch ex As Exception

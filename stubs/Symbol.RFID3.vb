@@ -1,7 +1,8 @@
 ' STAND-IN for the handheld's RFID reader library (Symbol.RFID3), a device that cannot be had
-' here. Tags are read from a text file named by the environment variable RFID_TAG_FILE: while an
-' inventory is armed, each line added to the file is one trigger pull that reads that tag ID
-' (24 hex characters). EPC writes are remembered, so a rewritten tag reads back with its new ID.
+' here. Tags are read from a text file named by the environment variable RFID_TAG_FILE: each line
+' added to the file is one pull of the handheld's one trigger, which reads that tag ID (24 hex
+' characters) on the reader armed last among those still armed (the screen in front); with none
+' armed it reads nothing. EPC writes are remembered, so a rewritten tag reads back with its new ID.
 Imports System.IO
 Imports System.Threading
 
@@ -176,6 +177,12 @@ Namespace Symbol.RFID3
         ''' EPC rewrites, old ID to new ID: they belong to the tags, not to one reader.
         ''' </summary>
         Private Shared ReadOnly s_Rewrites As New Dictionary(Of String, String)(StringComparer.OrdinalIgnoreCase)
+        ''' <summary>
+        ''' The armed readers in the order they were armed; the last one gets the next pull.
+        ''' </summary>
+        Private Shared ReadOnly s_Armed As New List(Of RFIDReader)
+        Private Shared s_Poller As Timer
+        Private Shared s_intLinesSeen As Integer
 
         Private ReadOnly m_strHostName As String
         Private ReadOnly m_uintPort As UInteger
@@ -187,8 +194,6 @@ Namespace Symbol.RFID3
         Private ReadOnly m_ReadTags As New List(Of String)
         Private ReadOnly m_SeenTags As New HashSet(Of String)(StringComparer.OrdinalIgnoreCase)
         Private m_blnConnected As Boolean
-        Private m_Timer As Timer
-        Private m_intLinesSeen As Integer
 
         Public Sub New(ByVal strHostName As String, ByVal uintPort As UInteger, ByVal intTimeout As Integer)
             m_strHostName = strHostName
@@ -220,15 +225,20 @@ Namespace Symbol.RFID3
         End Sub
 
         Friend Sub Arm(ByVal blnHandheld As Boolean)
-            SyncLock m_Lock
-                m_intLinesSeen = ReadLines().Length
+            SyncLock s_Armed
+                If s_Poller Is Nothing Then
+                    s_intLinesSeen = ReadLines().Length
+                    s_Poller = New Timer(AddressOf Poll, Nothing, 200, Timeout.Infinite)
+                End If
+                s_Armed.Remove(Me)
+                s_Armed.Add(Me)
             End SyncLock
-            If m_Timer Is Nothing Then m_Timer = New Timer(AddressOf Poll, Nothing, 200, 200)
         End Sub
 
         Friend Sub Disarm()
-            If m_Timer IsNot Nothing Then m_Timer.Dispose()
-            m_Timer = Nothing
+            SyncLock s_Armed
+                s_Armed.Remove(Me)
+            End SyncLock
         End Sub
 
         Friend Function TakeReadTags(ByVal intMaxTags As Integer) As TagData()
@@ -274,26 +284,41 @@ Namespace Symbol.RFID3
             End Try
         End Function
 
-        Private Sub Poll(ByVal state As Object)
+        ''' <summary>
+        ''' Hands each new line of the tag file to the reader in front, one pull after another.
+        ''' </summary>
+        Private Shared Sub Poll(ByVal state As Object)
             Dim strLines() As String = ReadLines()
             Dim lstPulled As New List(Of String)
-            SyncLock m_Lock
-                If strLines.Length < m_intLinesSeen Then m_intLinesSeen = strLines.Length
-                For i As Integer = m_intLinesSeen To strLines.Length - 1
-                    Dim strTagID As String = strLines(i).Trim()
-                    If strTagID.Length = 0 Then Continue For
-                    SyncLock s_Rewrites
-                        If s_Rewrites.ContainsKey(strTagID) Then strTagID = s_Rewrites(strTagID)
-                    End SyncLock
-                    m_ReadTags.Add(strTagID)
-                    m_SeenTags.Add(strTagID)
-                    lstPulled.Add(strTagID)
-                Next
-                m_intLinesSeen = strLines.Length
+            SyncLock s_Armed
+                If strLines.Length < s_intLinesSeen Then s_intLinesSeen = strLines.Length
+                lstPulled.AddRange(strLines.Skip(s_intLinesSeen).Select(Function(s) s.Trim()).Where(Function(s) s.Length > 0))
+                s_intLinesSeen = strLines.Length
             End SyncLock
             For Each strTagID As String In lstPulled
-                Events.Raise(Me, strTagID)
+                Dim reader As RFIDReader = Nothing
+                SyncLock s_Armed
+                    If s_Armed.Count > 0 Then reader = s_Armed(s_Armed.Count - 1)
+                End SyncLock
+                If reader IsNot Nothing Then reader.Read(strTagID)
             Next
+            s_Poller.Change(200, Timeout.Infinite)
+        End Sub
+
+        Private Sub Read(ByVal strTagID As String)
+            SyncLock s_Rewrites
+                If s_Rewrites.ContainsKey(strTagID) Then strTagID = s_Rewrites(strTagID)
+            End SyncLock
+            ' Checked as it raises: no read reaches a reader that was stopped, disconnected or
+            ' disposed meanwhile.
+            SyncLock s_Armed
+                If Not (m_blnConnected AndAlso s_Armed.Contains(Me)) Then Exit Sub
+            End SyncLock
+            SyncLock m_Lock
+                m_ReadTags.Add(strTagID)
+                m_SeenTags.Add(strTagID)
+            End SyncLock
+            Events.Raise(Me, strTagID)
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose

@@ -69,9 +69,9 @@ Public Class AssetTests
                                                                                          l.btnSelect.PerformClick()
                                                                                      End Sub)
                                                f.btnInputLocation.PerformClick()
+                                               ' The parent is picked by its tag: the pull goes to the lookup in front alone.
                                                UiHelper.OnForm(Of frmAssetsLookup)(Sub(l)
-                                                                                       l.txtAssetNo.Text = "A000"
-                                                                                       UiHelper.Tap(l.btnSearch)
+                                                                                       Pull("E00000000000000000000001")
                                                                                        l.dgItem.CurrentRowIndex = 0
                                                                                        l.btnSelect.PerformClick()
                                                                                    End Sub)
@@ -96,6 +96,8 @@ Public Class AssetTests
 
     <Fact>
     Public Sub LookupByTagThenEditSavesAndExports()
+        Dim strFoundAfterEdit As String = Nothing
+        Dim blnEmptyEditOpened As Boolean
         UiHelper.OnForm(Of frmAssetsMenu)(Sub(f)
                                                 f.btnLookupEditAsset.PerformClick()
                                                 UiHelper.Tap(f.pbExit)
@@ -111,6 +113,18 @@ Public Class AssetTests
                                                                                     End Sub)
                                                   f.dgItem.CurrentRowIndex = 0
                                                   f.btnSelect.PerformClick()
+                                                  ' Back from Edit, a tag read searches again.
+                                                  Pull("E00000000000000000000002")
+                                                  strFoundAfterEdit = f.lblTotalRecord.Text & " " & f.txtRFIDTag.Text
+                                                  ' Edit on a search that found nothing opens no edit form.
+                                                  f.txtAssetNo.Text = "NONE"
+                                                  f.txtRFIDTag.Text = ""
+                                                  UiHelper.Tap(f.btnSearch)
+                                                  UiHelper.OnForm(Of frmAssetsEdit)(Sub(ed)
+                                                                                        blnEmptyEditOpened = True
+                                                                                        ed.DialogResult = DialogResult.Cancel
+                                                                                    End Sub)
+                                                  f.btnSelect.PerformClick()
                                                   f.btnCancel.PerformClick()
                                               End Sub)
         Using f As New frmAssetsMenu
@@ -118,6 +132,8 @@ Public Class AssetTests
         End Using
 
         Assert.Equal({"Saved Successfully!"}, UiHelper.Messages.ToArray())
+        Assert.Equal("1 E00000000000000000000002", strFoundAfterEdit)
+        Assert.False(blnEmptyEditOpened)
         Dim dr As DataRow = TestEnvironment.Query("SELECT * FROM tbAsset WHERE AssetNo='A000'").Rows(0)
         Assert.Equal({"S2", "W2", "E00000000000000000000002"}, {dr("AssetStatusNo"), dr("WorkAreaNo"), dr("RFIDNo")})
         Assert.Equal({"A000,S2,W2,,,E00000000000000000000002"}, File.ReadAllLines(Path.Combine(g_strDeviceAssetDir, "AssetEdit.csv")))
