@@ -9,12 +9,10 @@ Imports System.Threading
 Namespace Symbol.RFID3
 
     Public Enum START_TRIGGER_TYPE
-        START_TRIGGER_TYPE_IMMEDIATE = 0
         START_TRIGGER_TYPE_HANDHELD = 2
     End Enum
 
     Public Enum STOP_TRIGGER_TYPE
-        STOP_TRIGGER_TYPE_IMMEDIATE = 0
         STOP_TRIGGER_TYPE_HANDHELD_WITH_TIMEOUT = 2
     End Enum
 
@@ -24,14 +22,10 @@ Namespace Symbol.RFID3
     End Enum
 
     Public Enum MEMORY_BANK
-        MEMORY_BANK_RESERVED = 0
         MEMORY_BANK_EPC = 1
-        MEMORY_BANK_TID = 2
-        MEMORY_BANK_USER = 3
     End Enum
 
     Public Enum ACCESS_OPERATION_CODE
-        ACCESS_OPERATION_READ = 0
         ACCESS_OPERATION_WRITE = 1
     End Enum
 
@@ -144,7 +138,7 @@ Namespace Symbol.RFID3
         End Sub
         Public Sub Perform(ByVal filter As Object, ByVal trigger As TriggerInfo, ByVal antennaInfo As Object)
             m_Reader.CheckConnected()
-            m_Reader.Arm(trigger Is Nothing OrElse trigger.StartTrigger.Type = START_TRIGGER_TYPE.START_TRIGGER_TYPE_HANDHELD)
+            m_Reader.Arm()
         End Sub
         Public Sub [Stop]()
             m_Reader.CheckConnected()
@@ -224,7 +218,7 @@ Namespace Symbol.RFID3
             If Not m_blnConnected Then Throw New InvalidUsageException("The reader is not connected.")
         End Sub
 
-        Friend Sub Arm(ByVal blnHandheld As Boolean)
+        Friend Sub Arm()
             SyncLock s_Armed
                 If s_Poller Is Nothing Then
                     s_intLinesSeen = ReadLines().Length
