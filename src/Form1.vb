@@ -83,8 +83,8 @@ Public Class Form1
 
 	Private Sub btnGetRemoteSharedName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetRemoteSharedName.Click
 		Try
-			' Queries the local name "RB", not the "REM" name this form maps.
-			Dim strRemoteSharedName As String = Network.GetRemoteName("RB")
+			' Queries the "REM" name this form maps.
+			Dim strRemoteSharedName As String = Network.GetRemoteName("REM")
 			MessageBox.Show(strRemoteSharedName)
 
 		Catch ex As Exception

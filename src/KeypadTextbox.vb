@@ -122,7 +122,7 @@ Public Class KeypadTextbox
                 pen As New Pen(Color.Black)
 
             ' Clips inside the 1-pixel border so long text cannot draw over it.
-            e.Graphics.Clip = New Region(New Rectangle(1, 1, ClientRectangle.Width - 2, ClientRectangle.Height - 2))
+            e.Graphics.SetClip(New Rectangle(1, 1, ClientRectangle.Width - 2, ClientRectangle.Height - 2))
 
             sngLeft = 1
 

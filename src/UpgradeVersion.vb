@@ -143,7 +143,7 @@ Public Class UpgradeField
                     OrElse TypeOf DefaultValue Is Single _
                     OrElse TypeOf DefaultValue Is Double _
                     OrElse TypeOf DefaultValue Is Decimal Then
-                strText = strText & " DEFAULT " & CStr(DefaultValue)
+                strText = strText & " DEFAULT " & Convert.ToString(DefaultValue, Globalization.CultureInfo.InvariantCulture)
             Else
                 strText = strText & " DEFAULT " & CStr(DefaultValue)
             End If
@@ -201,7 +201,7 @@ Public Class UpgradeField
                     OrElse TypeOf DefaultValue Is Single _
                     OrElse TypeOf DefaultValue Is Double _
                     OrElse TypeOf DefaultValue Is Decimal Then
-                strText = strText & " DEFAULT " & CStr(DefaultValue)
+                strText = strText & " DEFAULT " & Convert.ToString(DefaultValue, Globalization.CultureInfo.InvariantCulture)
             Else
                 strText = strText & " DEFAULT " & CStr(DefaultValue)
             End If
@@ -223,7 +223,7 @@ Public Class UpgradeField
     Friend Function CompareColumn(ByVal drColDef As DataRow) As Boolean
 
         If FieldType = SqlDbType.Variant And Not CStr(drColDef("datatype")) = "sql_variant" Then Return False
-        If Not CStr(drColDef("datatype")) = CType(FieldType, SqlDbType).ToString().ToLower() Then Return False
+        If FieldType <> SqlDbType.Variant AndAlso Not CStr(drColDef("datatype")) = CType(FieldType, SqlDbType).ToString().ToLower() Then Return False
         Select Case FieldType
             Case SqlDbType.BigInt, _
                     SqlDbType.Bit, _

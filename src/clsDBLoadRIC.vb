@@ -213,15 +213,16 @@ Public Class clsDBLoadRIC
         Try
             Dim sSQL As String = "Delete FROM [tbLoadRic] WHERE [RecordNo] = @RecordNo"
             Using sCnn As New SqlCeConnection(g_strConnectionString)
-                Dim sComm As New SqlCeCommand(sSQL, sCnn)
-                sCnn.Open()
+                Using sComm As New SqlCeCommand(sSQL, sCnn)
+                    sCnn.Open()
 
-                With sComm
-                    .Parameters.AddWithValue("@RecordNo", guidID)
+                    With sComm
+                        .Parameters.AddWithValue("@RecordNo", guidID)
 
-                End With
+                    End With
 
-                sComm.ExecuteNonQuery()
+                    sComm.ExecuteNonQuery()
+                End Using
 
                 sCnn.Close()
             End Using

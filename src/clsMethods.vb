@@ -130,6 +130,15 @@ Public Class clsMethods
     End Sub
 
     ''' <summary>
+    ''' One CSV field: a value holding a comma, a quote or a line break goes in double quotes with
+    ''' its quotes doubled, so Hose, 30m stays one field; any other value is written as it is.
+    ''' </summary>
+    Public Shared Function CSVField(ByVal strValue As String) As String
+        If strValue Is Nothing OrElse strValue.IndexOfAny(New Char() {","c, """"c, ControlChars.Cr, ControlChars.Lf}) < 0 Then Return strValue
+        Return """" & strValue.Replace("""", """""") & """"
+    End Function
+
+    ''' <summary>
     ''' Returns 0 for Nothing, empty or non-numeric text, so a failed parse cannot be told from a
     ''' real zero.
     ''' </summary>

@@ -45,6 +45,10 @@ Public Class clsSettings
     Public RFIDTransmitPowerIndex As Integer = 250
 
     Public SQLConnectionString As String = "Data Source=127.0.0.1,1433; Initial Catalog=ValtatiaNexusMobilityAddon; User ID=sa; Password=<password>;"
+    ''' <summary>
+    ''' The settings screen's password; a file without it keeps the built-in one.
+    ''' </summary>
+    Public AdminPassword As String = g_AdminPassword
 
     Public ExportFolderUNCPath As String = ""
     Public ExportFolderDomain As String = ""

@@ -6,7 +6,7 @@ Public Class frmAdminPass
     ''' </summary>
     Private Sub btnOk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnOk.Click
         ' Leading and trailing spaces typed on the soft keyboard are ignored before comparing.
-        If txtPassword.Text.Trim = "<ADMIN_PASSWORD>" Then
+        If txtPassword.Text.Trim = g_AppSettings.AdminPassword Then
             ' Setting DialogResult closes a dialog shown with ShowDialog and returns OK to the
             ' caller.
             Me.DialogResult = Windows.Forms.DialogResult.OK

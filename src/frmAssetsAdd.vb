@@ -344,8 +344,8 @@ Public Class frmAssetsAdd
 
     ''' <summary>
     ''' strNewRFID must be at least 24 hex characters, or Substring or Byte.Parse will throw. The
-    ''' caller's text box is updated right away, but the write itself finishes later on a pool
-    ''' thread.
+    ''' write is done when this returns, and a failed write throws, so the caller's text box only
+    ''' shows a number the tag holds.
     ''' </summary>
     Private Sub WriteRFIDTag(ByVal strCurrentRFID As String, ByVal strNewRFID As String)
         Dim BaseIndex As Integer
@@ -372,7 +372,7 @@ Public Class frmAssetsAdd
         Next
         m_WriteParams.WriteData = writeData
 
-        Call RunAccessOps(ACCESS_OPERATION_CODE.ACCESS_OPERATION_WRITE)
+        m_ReaderAPI.Actions.TagAccess.WriteWait(m_SelectedTagID, m_WriteParams, Nothing)
     End Sub
 
     Friend Sub RunAccessOps(ByVal opCommand As Symbol.RFID3.ACCESS_OPERATION_CODE)
@@ -597,13 +597,13 @@ Public Class frmAssetsAdd
                                         strWorkGroupNo, strRFIDNo)
 
             ' The field order here sets the column layout of AssetAdd.csv: 19 values, with dates
-            ' in dd/MM/yyyy form. Values are written as entered, with no quoting.
+            ' in dd/MM/yyyy form. The descriptions are quoted when they hold a comma.
             Dim mySb As New StringBuilder
             Dim strLine As String = ""
             strLine = strLine & strAssetNo & ","
             strLine = strLine & strAssetType & ","
-            strLine = strLine & strShortDesc & ","
-            strLine = strLine & strLongDesc & ","
+            strLine = strLine & clsMethods.CSVField(strShortDesc) & ","
+            strLine = strLine & clsMethods.CSVField(strLongDesc) & ","
             strLine = strLine & strAssetStatus & ","
             strLine = strLine & strWorkArea & ","
             strLine = strLine & strCriticalFactor & ","
@@ -662,8 +662,11 @@ Public Class frmAssetsAdd
         Catch ex As Exception
             MessageBox.Show(ex.Message, "Error")
         Finally
-            'Start reading
-            StartReading()
+            'Start reading; a reader that never connected has none to restart
+            Try
+                StartReading()
+            Catch ex As Exception
+            End Try
         End Try
     End Sub
 

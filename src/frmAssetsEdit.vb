@@ -185,7 +185,8 @@ Public Class frmAssetsEdit
                 MessageBox.Show(ex.Message, "Error")
             End Try
         Finally
-
+            ' Stopped first, as a read of only the ignore tag left the inventory running.
+            StopReading()
             StartReading()
         End Try
 
@@ -235,13 +236,12 @@ Public Class frmAssetsEdit
             arrayData(i + 1) = Byte.Parse(strNewRFID.Substring((i + 1) * 2, 2), System.Globalization.NumberStyles.HexNumber)
         Next
         m_WriteParams.WriteData = arrayData
-        'Do The Write 
-        RunAccessOps(ACCESS_OPERATION_CODE.ACCESS_OPERATION_WRITE)
+        ' Do the write here, so that a failure throws before the caller shows the new number.
+        m_ReaderAPI.Actions.TagAccess.WriteWait(m_SelectedTagID, m_WriteParams, Nothing)
     End Sub
 
     ''' <summary>
-    ''' Returns before the write happens. The callers set txtRFIDNo straight after, so the box can
-    ''' show a number the tag never got.
+    ''' Returns before the write happens; its failure shows only in a message box.
     ''' </summary>
     Friend Sub RunAccessOps(ByVal opCommand As ACCESS_OPERATION_CODE)
 
@@ -398,8 +398,11 @@ Public Class frmAssetsEdit
                 MessageBox.Show(ex.Message, "Error")
             End Try
         Finally
-
-            StartReading()
+            ' A reader that never connected has no reading to restart.
+            Try
+                StartReading()
+            Catch ex As Exception
+            End Try
         End Try
 
     End Sub

@@ -73,17 +73,17 @@ Public Class frmAssetsLookup
         End If
 
         Try
-            ' The RFID reader is used only when tag assigning is enabled; the barcode scanner is
-            ' always set up.
-            If g_blnRFIDEnableAssignTag Then
-                Call ConnectRFIDReader(True)
-                Call StartReading()
-            End If
-
             Call InitialScanner()
 
             ' AssetNo set by the caller before the form is shown prefills the search box.
             txtAssetNo.Text = m_strAssetNo
+
+            ' The RFID reader is used only when tag assigning is enabled; the barcode scanner is
+            ' always set up, before a reader that cannot connect stops the rest.
+            If g_blnRFIDEnableAssignTag Then
+                Call ConnectRFIDReader(True)
+                Call StartReading()
+            End If
         Catch ex As Exception
             MessageBox.Show("frmAssets_Load Error: " & ex.Message)
         End Try
@@ -105,12 +105,14 @@ Public Class frmAssetsLookup
     ''' form.
     ''' </summary>
     Private Sub frmAssetsLookup_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.isBackground = False
         m_myScanAPI.StartRead(False)
         m_myScanAPI.AttachStatusNotify(m_myStatusNotifyHandler)
     End Sub
 
     Private Sub frmAssetsLookup_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.StopRead()
         m_myScanAPI.isBackground = True
         m_myScanAPI.DetachStatusNotify()
@@ -405,8 +407,8 @@ Public Class frmAssetsLookup
                             ' which WriteRFIDTag reads as 12 hex bytes. A different format or
                             ' length breaks that parse.
                             Dim strNewTagID As String = "E" & Date.Now.ToString("yyyyMMddHHmmssfff000000")
-                            ' The write is queued on a pool thread, so the new ID shows on screen
-                            ' before the tag holds it.
+                            ' A failed write throws, so the new ID shows only once the tag
+                            ' holds it.
                             Call WriteRFIDTag(strTagID, strNewTagID)
 
                             txtRFIDTag.Text = strNewTagID
@@ -423,6 +425,8 @@ Public Class frmAssetsLookup
         Catch ex As System.Exception
             MessageBox.Show(ex.Message, "Error")
         Finally
+            ' Stopped first, as a read of only ignored tags left the inventory running.
+            StopReading()
             StartReading()
         End Try
     End Sub
@@ -476,7 +480,8 @@ Public Class frmAssetsLookup
         Next i
 
         m_WriteParams.WriteData = WriteDataBytes
-        RunAccessOps(opCommand)
+        ' Written here and not on a pool thread, so that a failure throws before the new ID shows.
+        m_ReaderAPI.Actions.TagAccess.WriteWait(m_SelectedTagID, m_WriteParams, Nothing)
     End Sub
 
     Friend Sub RunAccessOps(ByVal opCommand As ACCESS_OPERATION_CODE)

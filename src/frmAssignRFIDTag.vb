@@ -123,6 +123,8 @@ Public Class frmAssignRFIDTag
                 MessageBox.Show(ex.Message, "Error")
             End Try
         Finally
+            ' Stopped first, as a read of only the ignored tag left the inventory running.
+            StopReading()
             StartReading()
         End Try
     End Sub
@@ -158,8 +160,7 @@ Public Class frmAssignRFIDTag
     End Sub
 
     Private Sub WriteRFIDTag(ByVal strCurrentRFID As String, ByVal strNewRFID As String)
-        ' WriteWait on the worker thread uses this field to pick the tag to overwrite, so it must
-        ' be set before RunAccessOps queues the write.
+        ' WriteWait uses this field to pick the tag to overwrite.
         m_SelectedTagID = strCurrentRFID
         m_WriteParams = New Symbol.RFID3.TagAccess.WriteAccessParams
 
@@ -180,7 +181,8 @@ Public Class frmAssignRFIDTag
             arrHexBytes(i + 1) = Byte.Parse(strNewRFID.Substring((i + 1) * 2, 2), System.Globalization.NumberStyles.HexNumber)
         Next
         m_WriteParams.WriteData = arrHexBytes
-        RunAccessOps(ACCESS_OPERATION_CODE.ACCESS_OPERATION_WRITE)
+        ' The write finishes or throws here, before the caller shows the new ID.
+        m_ReaderAPI.Actions.TagAccess.WriteWait(m_SelectedTagID, m_WriteParams, Nothing)
     End Sub
 
     Friend Sub RunAccessOps(ByVal opCommand As Symbol.RFID3.ACCESS_OPERATION_CODE)
@@ -283,11 +285,13 @@ Public Class frmAssignRFIDTag
                     Dim outFileNameString As String = g_strDeviceRFIDTagDir & "\RFIDTag_" & DateTime.Now.ToString("ddMMyyyyHHmmssfff") & ".csv"
                     clsMethods.CreateCSVFileUNCPath(txtStr.ToString, outFileNameString, False)
                 Catch ex As Exception
+                    Throw
                 End Try
             End If
 
         Catch ex As Exception
-
+            ' The caller shows the error instead of "Exported successfully!".
+            Throw
         End Try
     End Sub
 
@@ -421,7 +425,11 @@ Public Class frmAssignRFIDTag
         Catch ex As Exception
             lblMsg.Text = "Error: " & ex.Message
         Finally
-            StartReading()
+            ' A reader that never connected has no reading to restart.
+            Try
+                StartReading()
+            Catch ex As Exception
+            End Try
         End Try
     End Sub
 

@@ -43,7 +43,8 @@ Public Class frmInvalidTransaction
                     clsDBLoadRIC.DeleteTran(gGUID)
                     'delete the current transaction
                     Dim dt As DataTable = dgItem.DataSource
-                    dt.Rows.RemoveAt(i)
+                    ' The grid's row index counts the rows as shown, sorted or not.
+                    dt.Rows.Remove(dt.DefaultView(i).Row)
                     dgItem.Refresh()
                 End If
 
@@ -110,15 +111,16 @@ Public Class frmInvalidTransaction
                             Dim strFileName As String = g_strExportFolderRootPath & g_strExportFolderRIC & "\" & "LoadRic.csv"
                             clsMethods.CreateCSVFileUNCPath(stBuilder.ToString, strFileName, True)
                         Catch ex As Exception
+                            Throw
                         End Try
                     End If
                     'delete the current transaction
                     Dim gGUIDDEL As New Guid(strIDGUID)
-                    ' The delete runs after the export attempt, and it runs whether or not the
-                    ' write above succeeded.
+                    ' The delete runs only after the write above succeeded; a failed write is
+                    ' shown by the outer catch and the transaction stays.
                     clsDBLoadRIC.DeleteTran(gGUIDDEL)
                     Dim dt As DataTable = dgItem.DataSource
-                    dt.Rows.RemoveAt(i)
+                    dt.Rows.Remove(dt.DefaultView(i).Row)
                     dgItem.Refresh()
 
                 Else

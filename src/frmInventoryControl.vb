@@ -347,6 +347,7 @@ Public Class frmInventoryControl
     ''' status notification is detached and re-attached; read notification stays attached.
     ''' </summary>
     Private Sub frmInventoryControl_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.isBackground = False
         m_myScanAPI.StartRead(False)
         m_myScanAPI.AttachStatusNotify(m_myStatusNotifyHandler)
@@ -354,6 +355,7 @@ Public Class frmInventoryControl
     End Sub
 
     Private Sub frmInventoryControl_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.StopRead()
         m_myScanAPI.isBackground = True
         m_myScanAPI.DetachStatusNotify()

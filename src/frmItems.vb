@@ -236,9 +236,9 @@ Public Class frmItems
         ' With Select hidden, the form can only return through Cancel.
         Me.btnSelect.Visible = m_blnShowSelectButton
         If Not m_blnShowOnHandn Then
-            ' Only the grid's column style is removed. The OnHandQty column stays in the data
-            ' table.
-            Me.dgItem.TableStyles(0).GridColumnStyles.Remove(Me.colOnHand)
+            ' A zero width only hides the column, so index 3 still reads the quantity and the
+            ' cells after it keep their places.
+            Me.colOnHand.Width = 0
         End If
         Try
             Me.InitialScanner()
@@ -273,12 +273,14 @@ Public Class frmItems
     ''' read are toggled here and in frmItems_Deactivate.
     ''' </summary>
     Private Sub frmItems_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         Me.m_myScanAPI.isBackground = False
         Me.m_myScanAPI.StartRead(False)
         Me.m_myScanAPI.AttachStatusNotify(m_myStatusNotifyHandler)
     End Sub
 
     Private Sub frmItems_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         Me.m_myScanAPI.StopRead()
         Me.m_myScanAPI.isBackground = True
         Me.m_myScanAPI.DetachStatusNotify()

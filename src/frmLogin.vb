@@ -155,6 +155,7 @@ Public Class frmLogin
         End Try
     End Sub
     Private Sub frmLogin_Activated(ByVal sender As Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         ' This matches Deactivate: reading restarts and status events are re-attached, while read
         ' events stay attached the whole time.
         m_myScanAPI.isBackground = False
@@ -162,6 +163,7 @@ Public Class frmLogin
         m_myScanAPI.AttachStatusNotify(m_myStatusNotifyHandler)
     End Sub
     Private Sub frmLogin_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.StopRead()
         m_myScanAPI.isBackground = True
         m_myScanAPI.DetachStatusNotify()

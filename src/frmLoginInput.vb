@@ -94,9 +94,10 @@ Public Class frmLoginInput
         ' would otherwise overwrite the typed text with the first match.
         m_blnAllowSelect = False
         If strRequestor.Length > 0 Then
-            ' Prefix match on the cached table, with quotes doubled so a typed apostrophe cannot
-            ' break the filter: O'B gives RequestorID Like 'O''B%'.
-            m_dtRequester.DefaultView.RowFilter = "RequestorID Like '" & txtInputValue.Text.Trim.Replace("'", "''") & "%'"
+            ' Prefix match on the cached table, with quotes doubled and the wildcards * and % and
+            ' brackets each put in brackets, so typed text cannot break the filter: O'B* gives
+            ' RequestorID Like 'O''B[*]%'.
+            m_dtRequester.DefaultView.RowFilter = "RequestorID Like '" & System.Text.RegularExpressions.Regex.Replace(txtInputValue.Text.Trim.Replace("'", "''"), "[\[\]*%]", "[$0]") & "%'"
             lstRequester.DataSource = m_dtRequester.DefaultView
             lstRequester.DisplayMember = "RequestorID"
             lstRequester.ValueMember = "RequestorID"

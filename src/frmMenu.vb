@@ -28,9 +28,11 @@ Public Class frmMenu
 
 
         ' Only a Yes answer sets DialogResult. Cancel is the result the menu reports for a
-        ' confirmed logout.
+        ' confirmed logout; No turns sync detection back on.
         If MessageBox.Show("Are you sure?", "Logout", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = System.Windows.Forms.DialogResult.Yes Then
             Me.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Else
+            g_tmrSyncDetect.Enabled = True
         End If
 
     End Sub

@@ -224,6 +224,7 @@ Public Class frmReceipt
     End Sub
 
     Private Sub frmReceipt_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         ' The read and status handlers are resumed when the form comes back to the front. The read
         ' notify handler stays attached the whole time.
         m_myScanAPI.isBackground = False
@@ -232,6 +233,7 @@ Public Class frmReceipt
     End Sub
 
     Private Sub frmReceipt_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         ' The reader is stopped and status detached while another window is active.
         m_myScanAPI.StopRead()
         m_myScanAPI.isBackground = True
@@ -359,13 +361,13 @@ Public Class frmReceipt
             strLine = ""
             ' The row has 21 fields: site, due date, order, line no, from site, ship to, qty, UOM,
             ' receipt date, "ALL", eight empty fields, item ID, order type and a trailing empty
-            ' field. Values are joined without quoting.
-            strLine += strSiteID & ","
+            ' field. Typed or scanned values are quoted when they hold a comma.
+            strLine += clsMethods.CSVField(strSiteID) & ","
             strLine += strDueDate & ","
-            strLine += strOrderID & ","
+            strLine += clsMethods.CSVField(strOrderID) & ","
             strLine += intLineNo.ToString & ","
-            strLine += strFromSiteID & ","
-            strLine += strShipTo & ","
+            strLine += clsMethods.CSVField(strFromSiteID) & ","
+            strLine += clsMethods.CSVField(strShipTo) & ","
             strLine += objLoadReceipt.ReceiptQty & ","
             strLine += objLoadReceipt.UOM & ","
             strLine += objLoadReceipt.ReceiptDate & ","
@@ -389,11 +391,11 @@ Public Class frmReceipt
         If sbLine.ToString.Trim.Length > 0 Then
             Try
                 Dim strFilePath As String = g_strExportFolderRootPath & g_strExportFolderReceipt & "\LoadReceipt.csv"
-                ' Any exception here is dropped. The reset below still runs, so the lines are
-                ' cleared even if the file was not written.
+                ' A failed write is shown and the lines stay, so the transaction can be saved again.
                 clsMethods.CreateCSVFileUNCPath(sbLine.ToString, strFilePath, True)
             Catch ex As Exception
-
+                MessageBox.Show(ex.Message, "Error")
+                Exit Sub
             End Try
         End If
 

@@ -323,12 +323,14 @@ Public Class frmReceiptInput
     End Sub
 
     Private Sub frmReceiptInput_Activated(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Activated
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.isBackground = False
         m_myScanAPI.StartRead(False)
         m_myScanAPI.AttachStatusNotify(m_myStatusNotifyHandler)
     End Sub
 
     Private Sub frmReceiptInput_Deactivate(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Deactivate
+        If m_myScanAPI Is Nothing Then Exit Sub
         ' While another window is in front, reading stops and status notifications are detached.
         ' Activated restores both.
         m_myScanAPI.StopRead()

@@ -325,7 +325,7 @@ Public Class frmScanItems
             dgScanBarcode.Refresh()
         End If
 
-        lblTotalRecord.Text = dt.Rows.Count.ToString
+        lblTotalRecord.Text = clsDBStocktake.GetStocktake().Rows.Count.ToString
 
     End Sub
 
@@ -338,7 +338,7 @@ Public Class frmScanItems
             Dim guidID As Guid = New Guid(strGuidID)
             clsDBStocktake.DeleteStock(guidID)
             dt.Rows.Remove(dr(0))
-            lblTotalRecord.Text = dt.Rows.Count.ToString
+            lblTotalRecord.Text = clsDBStocktake.GetStocktake().Rows.Count.ToString
         End If
 
     End Sub
@@ -415,12 +415,13 @@ Public Class frmScanItems
                     ' leaves the local rows for the next save.
                     clsDBStocktake.Delete()
                 Catch ex As Exception
-
+                    Throw
                 End Try
             End If
 
         Catch ex As Exception
-
+            ' btnDone_Click shows the error, so a failed export is not taken for a saved one.
+            Throw
         End Try
 
 
@@ -487,6 +488,7 @@ Public Class frmScanItems
     End Sub
 
     Private Sub frmScanItems_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.isBackground = False
         m_myScanAPI.StartRead(False)
 
@@ -498,6 +500,7 @@ Public Class frmScanItems
     ''' detached; Activated restores both.
     ''' </summary>
     Private Sub frmScanItems_Deactivate(ByVal sender As System.Object, ByVal e As System.EventArgs)
+        If m_myScanAPI Is Nothing Then Exit Sub
         m_myScanAPI.StopRead()
 
         m_myScanAPI.isBackground = True

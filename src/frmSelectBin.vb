@@ -121,8 +121,8 @@ Public Class frmSelectBin
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Catch ex As Exception
                 MessageBox.Show(ex.Message)
-
-
+                ' The dialog stays open, so the caller gets no partly read row.
+                Exit Sub
             End Try
             Me.DialogResult = Windows.Forms.DialogResult.OK
 

@@ -141,7 +141,13 @@ Public Class frmSettings
         End Try
     End Sub
 
+    ''' <summary>
+    ''' The live connection string as the form opened, for Cancel to put back after a test.
+    ''' </summary>
+    Private m_strSQLConnectionString As String
+
     Private Sub frmSettings_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        m_strSQLConnectionString = g_strSQLConnectionString
         Try
             LoadGeneralSettings()
             LoadRFIDSettings()
@@ -154,6 +160,7 @@ Public Class frmSettings
     End Sub
 
     Private Sub btnCancel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnCancel.Click
+        g_strSQLConnectionString = m_strSQLConnectionString
         Me.Close()
     End Sub
 
@@ -238,8 +245,8 @@ Public Class frmSettings
             sqlServerDetails.SQLPort = Me.txtDBPort.Text
             sqlServerDetails.SQLUsername = Me.txtDBUsername.Text
             sqlServerDetails.SQLPassword = Me.txtDBPassword.Text
-            ' Replaces the live connection string before Save. Cancel does not restore it, and the
-            ' SQL Query tab uses it from then on.
+            ' Replaces the live connection string before Save, so the SQL Query tab uses it from
+            ' then on; Cancel restores the one the form opened with.
             g_strSQLConnectionString = clsMethods.BuildSQLConnectionString(sqlServerDetails)
             conDB = New SqlConnection(g_strSQLConnectionString)
             conDB.Open()

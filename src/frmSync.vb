@@ -65,6 +65,9 @@ Public Class frmSync
                 fieldName = "AssetModelLastSynced"
             Case "tbAssetWorkGroup"
                 fieldName = "AssetWorkGroupLastSynced"
+            Case Else
+                ' No local table has this name, so the file is passed over.
+                Exit Sub
         End Select
 
         If g_tbConfig.Rows.Count > 0 Then
@@ -83,9 +86,6 @@ Public Class frmSync
         intDiff = Math.Abs(timeDiff.TotalSeconds)
 
         If intDiff <= 1 Then Exit Sub
-        If filetablename <> "tbValidAccountLink" Then 'Account link record does not haff a key field, so only insert no delete
-            ClearMobileTable(filetablename)
-        End If
         ProgressBar1.Value = 0
         lblPercentage.Text = "0%"
         lblTitle.Text = "Syncing " & filetablename & ". " & "Please wait..."
@@ -130,9 +130,15 @@ Public Class frmSync
                             MySQLCETransaction = MySQLCEConnection.BeginTransaction(IsolationLevel.Serializable)
 
                             MySQLCECommand.Connection = MySQLCEConnection
+                            MySQLCECommand.Transaction = MySQLCETransaction
+                            ' The old rows go in the same transaction, so a file that fails to load
+                            ' leaves them as they were.
+                            If filetablename <> "tbValidAccountLink" Then 'Account link record does not haff a key field, so only insert no delete
+                                MySQLCECommand.CommandText = "DELETE FROM " & filetablename
+                                MySQLCECommand.ExecuteNonQuery()
+                            End If
                             MySQLCECommand.CommandType = CommandType.TableDirect
                             MySQLCECommand.CommandText = filetablename
-                            MySQLCECommand.Transaction = MySQLCETransaction
 
                             Using MySQLCEResultSet As SqlCeResultSet = MySQLCECommand.ExecuteResultSet(ResultSetOptions.Updatable)
                                 For intRow As Integer = 0 To intCount - 1
@@ -174,6 +180,7 @@ Public Class frmSync
                                 Catch ex1 As Exception
 
                                 End Try
+                                MessageBox.Show(ex.Message)
                             End Try
                             MySQLCEConnection.Close()
                         End Using
@@ -185,6 +192,7 @@ Public Class frmSync
                 End If
             End Using
         Catch ex As Exception
+            MessageBox.Show(ex.Message)
         End Try
     End Sub
 

@@ -86,11 +86,12 @@ Public Class frmUpdateApp
     Dim pbVal As Integer
     Dim maxVal As Integer
     Sub UpdateProgressValue(ByVal sender As Object, ByVal e As System.EventArgs)
-        pbProgress.Value = pbVal
+        pbProgress.Value = Math.Min(pbVal, pbProgress.Maximum)
         Application.DoEvents()
     End Sub
     Sub SetProgressMax(ByVal sender As Object, ByVal e As System.EventArgs)
-        pbProgress.Maximum = maxVal
+        ' A response sent in chunks has no length (-1) and keeps the bar's own maximum.
+        If maxVal >= 0 Then pbProgress.Maximum = maxVal
         Application.DoEvents()
     End Sub
 
@@ -177,6 +178,7 @@ Public Class frmUpdateApp
             m_resp = DirectCast(m_req.EndGetResponse(res), HttpWebResponse)
 
             Dim dtLastModified As DateTime = m_resp.LastModified
+            m_resp.Close()
             If dtLastModified > g_AppSettings.SoftwareUpdateDate Then
                 SetStatus("There is an update available. " & vbNewLine & "Do you want to update it?")
 
@@ -210,21 +212,30 @@ Public Class frmUpdateApp
     End Sub
 
     Public Sub OnDataRead(ByVal res As IAsyncResult)
-        Dim nBytes As Integer = m_resp.GetResponseStream.EndRead(res)
+        Try
+            Dim nBytes As Integer = m_resp.GetResponseStream.EndRead(res)
 
-        m_fs.Write(dataBuffer, 0, nBytes)
+            m_fs.Write(dataBuffer, 0, nBytes)
 
-        pbVal = pbVal + nBytes
-        pbProgress.Invoke(New System.EventHandler(AddressOf UpdateProgressValue))
+            pbVal = pbVal + nBytes
+            pbProgress.Invoke(New System.EventHandler(AddressOf UpdateProgressValue))
 
-        If nBytes > 0 Then
-            m_resp.GetResponseStream.BeginRead(dataBuffer, 0, DataBlockSize, New AsyncCallback(AddressOf OnDataRead), Me)
-        Else
-            m_fs.Close()
-            m_fs = Nothing
+            If nBytes > 0 Then
+                m_resp.GetResponseStream.BeginRead(dataBuffer, 0, DataBlockSize, New AsyncCallback(AddressOf OnDataRead), Me)
+            Else
+                m_fs.Close()
+                m_fs = Nothing
+                ' Frees the connection; AllDone reads only the response's headers.
+                m_resp.GetResponseStream.Close()
 
-            Me.Invoke(New System.EventHandler(AddressOf AllDone))
-        End If
+                Me.Invoke(New System.EventHandler(AddressOf AllDone))
+            End If
+        Catch ex As Exception
+            ' This runs on a network thread: a failed read or a closed screen ends the download
+            ' here, with the file closed.
+            If m_fs IsNot Nothing Then m_fs.Close()
+            MessageBox.Show(ex.Message, "Error")
+        End Try
     End Sub
 #End Region 'Network Function
 

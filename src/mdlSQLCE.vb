@@ -644,15 +644,15 @@ Module mdlSQLCE
             ' Check if database file exists
             If System.IO.File.Exists(g_strDatabaseFile) Then
                 ' Open database connection & Execute SQL
-                Dim sms_conn As New SqlCeConnection(g_strConnectionString)
-                sms_conn.Open()
-                Dim sms_cmd As New SqlCeCommand(strSQL, sms_conn)
-                sms_cmd.CommandType = CommandType.Text
-                ' Execute query
-                intRowsAffected = sms_cmd.ExecuteNonQuery()
-                sms_cmd.Dispose()
-                sms_conn.Close()
-                sms_conn.Dispose()
+                Using sms_conn As New SqlCeConnection(g_strConnectionString)
+                    sms_conn.Open()
+                    Using sms_cmd As New SqlCeCommand(strSQL, sms_conn)
+                        sms_cmd.CommandType = CommandType.Text
+                        ' Execute query
+                        intRowsAffected = sms_cmd.ExecuteNonQuery()
+                    End Using
+                    sms_conn.Close()
+                End Using
 
             End If
         Catch ex As Exception
@@ -670,12 +670,12 @@ Module mdlSQLCE
             Dim mySqlDCommand As SqlCeDataAdapter
             Dim dtResult As New DataTable()
 
-            Dim mySQLConnection As New SqlCeConnection(g_strConnectionString)
-            mySQLConnection.Open()
-            mySqlDCommand = New SqlCeDataAdapter(strSQL, mySQLConnection)
-            mySqlDCommand.Fill(dtResult)
-            mySQLConnection.Close()
-            mySQLConnection.Dispose()
+            Using mySQLConnection As New SqlCeConnection(g_strConnectionString)
+                mySQLConnection.Open()
+                mySqlDCommand = New SqlCeDataAdapter(strSQL, mySQLConnection)
+                mySqlDCommand.Fill(dtResult)
+                mySQLConnection.Close()
+            End Using
             myDataTable = dtResult
 
         Catch ex As Exception
@@ -692,14 +692,14 @@ Module mdlSQLCE
             Dim sqlAdapter As SqlCeDataAdapter
             Dim dsResult As New DataSet()
 
-            Dim mySqlCEConnection As New SqlCeConnection(g_strConnectionString)
-            mySqlCEConnection.Open()
+            Using mySqlCEConnection As New SqlCeConnection(g_strConnectionString)
+                mySqlCEConnection.Open()
 
-            sqlAdapter = New SqlCeDataAdapter(strSQL, mySqlCEConnection)
-            sqlAdapter.Fill(dsResult)
+                sqlAdapter = New SqlCeDataAdapter(strSQL, mySqlCEConnection)
+                sqlAdapter.Fill(dsResult)
 
-            mySqlCEConnection.Close()
-            mySqlCEConnection.Dispose()
+                mySqlCEConnection.Close()
+            End Using
             myDataSet = dsResult
 
         Catch ex As Exception
@@ -720,9 +720,7 @@ Module mdlSQLCE
             cmd.CommandText = strSql
             mySQLResultSet = cmd.ExecuteResultSet(ResultSetOptions.Scrollable Or ResultSetOptions.Updatable)
 
-            mySQLConnection.Close()
-            mySQLConnection.Dispose()
-
+            ' The connection stays open: the result set reads and updates through it.
             Return mySQLResultSet
         Catch ex As Exception
             MessageBox.Show(ex.Message)
@@ -749,8 +747,10 @@ Module mdlSQLCE
                 objValue = myreader.Item(0)
             End While
 
+        Catch ex As SqlCeException
+            ShowErrors(ex)
         Catch ex As Exception
-            ShowErrors(CType(ex, SqlCeException))
+            MessageBox.Show(ex.Message)
 
         Finally
 
