@@ -234,7 +234,7 @@ Public Class frmUpdateApp
             ' This runs on a network thread: a failed read or a closed screen ends the download
             ' here, with the file closed.
             If m_fs IsNot Nothing Then m_fs.Close()
-            MessageBox.Show(ex.Message, "Error")
+            MessageBox.Show(ex.GetBaseException().Message, "Error")
         End Try
     End Sub
 #End Region 'Network Function

@@ -58,6 +58,7 @@ Public Class AssetTests
                                                f.txtAssetNo.Text = "A000"
                                                f.btnSave.PerformClick()
                                                f.txtAssetNo.Text = "A001"
+                                               f.txtShortDesc.Text = "Pump, small"
                                                f.btnSave.PerformClick()
                                                f.cboStatus.SelectedValue = "S1"
                                                f.cboWorkArea.SelectedValue = "W1"
@@ -90,7 +91,7 @@ Public Class AssetTests
         Dim dr As DataRow = TestEnvironment.Query("SELECT * FROM tbAsset WHERE AssetNo='A001'").Rows(0)
         Assert.Equal({"S1", "W1", "LOC1", "A000", strRewritten}, {dr("AssetStatusNo"), dr("WorkAreaNo"), dr("AssetLocationNo"), dr("ParentAssetNo"), dr("RFIDNo")})
         Dim strLine As String = File.ReadAllLines(Path.Combine(g_strDeviceAssetDir, "AssetAdd.csv")).Single()
-        Assert.StartsWith("A001,E,,,S1,W1,C1,CC1,", strLine)
+        Assert.StartsWith("A001,E,""Pump, small"",,S1,W1,C1,CC1,", strLine)
         Assert.EndsWith("," & strRewritten, strLine)
     End Sub
 
@@ -144,6 +145,7 @@ Public Class AssetTests
         Directory.CreateDirectory(g_strDeviceRFIDTagDir)
         Dim strUnknown As String = Nothing
         Dim strFound As String = Nothing
+        Dim strAfterFailedExport As String = Nothing
         UiHelper.OnForm(Of frmAssignRFIDTag)(Sub(f)
                                                    Pull("E00000000000000000000009")
                                                    strUnknown = f.lblMsg.Text
@@ -151,6 +153,12 @@ Public Class AssetTests
                                                    f.btnSave.PerformClick()
                                                    Pull("E00000000000000000000009")
                                                    strFound = f.txtItemDesc.Text
+                                                   ' A share that cannot be reached is no success.
+                                                   Dim strShare As String = g_strExportFolderUNCPath
+                                                   g_strExportFolderUNCPath = Path.Combine(strShare, "missing")
+                                                   f.btnExport.PerformClick()
+                                                   strAfterFailedExport = f.lblMsg.Text
+                                                   g_strExportFolderUNCPath = strShare
                                                    f.btnExport.PerformClick()
                                                    f.btnClose.PerformClick()
                                                End Sub)
@@ -159,8 +167,55 @@ Public Class AssetTests
         End Using
         Assert.StartsWith("Tag ID not found in database.", strUnknown)
         Assert.Equal("Pump hose", strFound)
+        Assert.NotEqual("Exported successfully!", strAfterFailedExport)
+        Assert.Contains("The network name cannot be found", UiHelper.Messages.Single())
         Dim strFile As String = Directory.GetFiles(g_strDeviceRFIDTagDir, "RFIDTag_*.csv").Single()
         Assert.Equal({"""TagID"",""ItemDescription""", """E00000000000000000000009"",""Pump hose"""}, File.ReadAllLines(strFile))
+    End Sub
+
+    <Fact>
+    Public Sub AReaderThatCannotConnectLeavesScanningAndTheScreensWorking()
+        Dim lstErrors As New List(Of String)
+        Dim strScanned As String = Nothing
+        Dim pressNewNumber = Sub(f As Form, btn As Button)
+                                 Try
+                                     btn.PerformClick()
+                                 Catch ex As Exception
+                                     lstErrors.Add(f.Name & ": " & ex.Message)
+                                 End Try
+                                 f.Close()
+                             End Sub
+        ' The port cannot be read, so no reader connects.
+        g_strRFIDPort = "none"
+        Try
+            UiHelper.OnForm(Of frmAssetsLookup)(Sub(f)
+                                                      TestEnvironment.Scan("A000")
+                                                      strScanned = f.txtAssetNo.Text & ":" & f.lblTotalRecord.Text
+                                                      f.Close()
+                                                  End Sub)
+            Using f As New frmAssetsLookup(True)
+                f.ShowDialog()
+            End Using
+            UiHelper.OnForm(Of frmAssetsAdd)(Sub(f) pressNewNumber(f, f.btnCreateNewRFID))
+            Using f As New frmAssetsAdd("")
+                f.ShowDialog()
+            End Using
+            UiHelper.OnForm(Of frmAssetsEdit)(Sub(f) pressNewNumber(f, f.btnCreateNewRFID))
+            Using f As New frmAssetsEdit("A000")
+                f.ShowDialog()
+            End Using
+            UiHelper.OnForm(Of frmAssignRFIDTag)(Sub(f)
+                                                       f.txtRFIDTag.Text = "E00000000000000000000001"
+                                                       pressNewNumber(f, f.btnCreateNewRFID)
+                                                   End Sub)
+            Using f As New frmAssignRFIDTag
+                f.ShowDialog()
+            End Using
+        Finally
+            g_strRFIDPort = "5084"
+        End Try
+        Assert.Equal("A000:1", strScanned)
+        Assert.Empty(lstErrors)
     End Sub
 
 End Class

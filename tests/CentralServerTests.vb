@@ -98,13 +98,16 @@ Public Class CentralServerTests
                                            UiHelper.Tap(f.pbSetting)
                                            f.btnCancel.PerformClick()
                                        End Sub)
+        ' A password set in AppSettings.xml takes the built-in one's place.
+        g_AppSettings.AdminPassword = "<CHANGED_PASSWORD>"
         UiHelper.OnForm(Of frmAdminPass)(Sub(f)
-                                               f.txtPassword.Text = "wrong"
-                                               f.btnOk.PerformClick()
                                                f.txtPassword.Text = "<ADMIN_PASSWORD>"
+                                               f.btnOk.PerformClick()
+                                               f.txtPassword.Text = "<CHANGED_PASSWORD>"
                                                f.btnOk.PerformClick()
                                            End Sub)
         UiHelper.OnForm(Of frmSettings)(Sub(f)
+                                              g_AppSettings.AdminPassword = g_AdminPassword
                                               UiHelper.Tap(f.btnDBTestConnection)
                                               Dim strPassword As String = f.txtDBPassword.Text
                                               f.txtDBPassword.Text = "wrong"
@@ -136,8 +139,13 @@ Public Class CentralServerTests
         TestEnvironment.NewScanner()
         Dim strTyped As String = Nothing
         Dim strScanned As String = Nothing
+        Dim blnSyncOnAfterNo As Boolean
         UiHelper.OnForm(Of frmMenu)(Sub(f)
                                           f.btnItemLookup.PerformClick()
+                                          ' Staying after No keeps the sync detection on.
+                                          UiHelper.Answers.Enqueue("No")
+                                          UiHelper.Tap(f.pbExit)
+                                          blnSyncOnAfterNo = g_tmrSyncDetect.Enabled
                                           UiHelper.Tap(f.pbExit)
                                       End Sub)
         UiHelper.OnForm(Of frmItems)(Sub(f)
@@ -155,6 +163,45 @@ Public Class CentralServerTests
         End Using
         Assert.Equal("1", strTyped)
         Assert.Equal("ITEM1:1", strScanned)
+        Assert.True(blnSyncOnAfterNo)
+    End Sub
+
+    <Fact>
+    Public Sub ItemPickedWithoutTheOnHandColumnKeepsEachValue()
+        Dim strPicked As String = Nothing
+        UiHelper.OnForm(Of frmItems)(Sub(f)
+                                           f.txtItemID.Text = "ITEM1"
+                                           UiHelper.Tap(f.btnSearchItemCode)
+                                           f.dgItem.CurrentRowIndex = 0
+                                           f.btnSelect.PerformClick()
+                                           If f.DialogResult = DialogResult.None Then f.btnCancel.PerformClick()
+                                       End Sub)
+        Using f As New frmItems(True, False)
+            If f.ShowDialog() = DialogResult.OK Then strPicked = String.Join(",", f.ItemID, f.BinID, f.UOM)
+        End Using
+        Assert.Equal("ITEM1,B1,EA", strPicked)
+        Assert.Empty(UiHelper.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub LoginCodeInputListsTheRequestorsMatchingAnyTypedText()
+        Dim lstShown As New List(Of String)
+        UiHelper.OnForm(Of frmLoginInput)(Sub(f)
+                                                For Each strTyped In {"js", "J*", "[%"}
+                                                    f.txtInputValue.Text = strTyped
+                                                    Try
+                                                        GetType(Control).GetMethod("OnKeyUp", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.txtInputValue, New Object() {New KeyEventArgs(Keys.S)})
+                                                        lstShown.Add(If(f.lstRequester.Visible, f.lstRequester.Items.Count.ToString(), "hidden"))
+                                                    Catch ex As Reflection.TargetInvocationException
+                                                        lstShown.Add(ex.InnerException.Message)
+                                                    End Try
+                                                Next
+                                                f.btnCancel.PerformClick()
+                                            End Sub)
+        Using f As New frmLoginInput("Please enter Login Code:", "")
+            f.ShowDialog()
+        End Using
+        Assert.Equal({"1", "hidden", "hidden"}, lstShown.ToArray())
     End Sub
 
 End Class

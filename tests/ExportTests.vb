@@ -117,12 +117,23 @@ Public Class ExportTests
         StoreInvalidLine("P3")
         Dim intRowsShown As Integer
         Dim intRowsLeft As Integer = -1
+        Dim intRowsAfterFailedExport As Integer = -1
         UiHelper.OnForm(Of frmInvalidTransaction)(Sub(f)
-                                                        intRowsShown = DirectCast(f.dgItem.DataSource, DataTable).Rows.Count
+                                                        Dim dt As DataTable = DirectCast(f.dgItem.DataSource, DataTable)
+                                                        intRowsShown = dt.Rows.Count
                                                         f.dgItem.CurrentRowIndex = 0
                                                         f.btnProcess.PerformClick()
+                                                        ' Sorted as a header tap sorts it: the first row shown is the table's last.
+                                                        dt.DefaultView.Sort = "RecordNo " & If(String.Compare(dt.Rows(0)("RecordNo").ToString(), dt.Rows(1)("RecordNo").ToString()) < 0, "DESC", "ASC")
+                                                        f.dgItem.CurrentRowIndex = 0
                                                         f.btnRemoveItem.PerformClick()
                                                         TestEnvironment.Central("INSERT INTO DBSglep..ldr_acct VALUES ('DFES', 'CC1', '260', 'F1', 'P3', 'O', 'E')")
+                                                        ' A share that cannot be reached keeps the transaction.
+                                                        g_strExportFolderUNCPath = Path.Combine(m_strShare, "missing")
+                                                        f.dgItem.CurrentRowIndex = 0
+                                                        f.btnProcess.PerformClick()
+                                                        intRowsAfterFailedExport = clsDBLoadRIC.LoadInvalidTransaction().Rows.Count
+                                                        g_strExportFolderUNCPath = m_strShare
                                                         f.dgItem.CurrentRowIndex = 0
                                                         f.btnProcess.PerformClick()
                                                         intRowsLeft = f.dgItem.BindingContext(f.dgItem.DataSource).Count
@@ -135,6 +146,8 @@ Public Class ExportTests
         End Using
         Assert.Equal(2, intRowsShown)
         Assert.Equal(0, intRowsLeft)
+        Assert.Equal(1, intRowsAfterFailedExport)
+        Assert.Contains("The network name cannot be found: " & Path.Combine(m_strShare, "missing"), UiHelper.Messages)
         Assert.Contains("Account link is not valid!", UiHelper.Messages)
         Assert.Equal("Please select one item row", UiHelper.Messages(UiHelper.Messages.Count - 2))
         Assert.Equal({"DFES,FM,ITEM1,B1,2,JSMITH,John Smith,,1000042,,,,,DFES,CC1,260,F1,P3,,"}, File.ReadAllLines(Path.Combine(m_strShare, "RIC", "LoadRic.csv")))
@@ -157,6 +170,10 @@ Public Class ExportTests
                                                                                       UiHelper.Tap(ri.btnAddItem)
                                                                                   End Sub)
                                              UiHelper.Tap(f.btnAddItem)
+                                             ' A share that cannot be reached keeps the order lines for another save.
+                                             g_strExportFolderUNCPath = Path.Combine(m_strShare, "missing")
+                                             UiHelper.Tap(f.btnSave)
+                                             g_strExportFolderUNCPath = m_strShare
                                              UiHelper.Tap(f.btnSave)
                                              f.Close()
                                          End Sub)
@@ -164,7 +181,7 @@ Public Class ExportTests
             f.ShowDialog()
         End Using
 
-        Assert.Equal({"Please enter Order ID", "Please enter Ship To", "Invalid Ship To Code", "There is no Order line for this transaction. Please enter at least one.", "Are you sure want to add this item?" & vbCrLf & vbCrLf & "ItemID: ITEM1" & vbCrLf & "Desc: Hose reel" & vbCrLf & "Receipt Qty: 5", "Are you sure want to save and finish this transaction?"}, UiHelper.Messages.ToArray())
+        Assert.Equal({"Please enter Order ID", "Please enter Ship To", "Invalid Ship To Code", "There is no Order line for this transaction. Please enter at least one.", "Are you sure want to add this item?" & vbCrLf & vbCrLf & "ItemID: ITEM1" & vbCrLf & "Desc: Hose reel" & vbCrLf & "Receipt Qty: 5", "Are you sure want to save and finish this transaction?", "The network name cannot be found: " & Path.Combine(m_strShare, "missing"), "Are you sure want to save and finish this transaction?"}, UiHelper.Messages.ToArray())
         Dim strFields() As String = File.ReadAllLines(Path.Combine(m_strShare, "Receipt", "LoadReceipt.csv")).Single().Split(","c)
         Assert.Equal(21, strFields.Length)
         Assert.Equal({"DFES", "PO123", "1", "DFES", "ST01", "5", "EA", "ALL", "ITEM1", "PO"}, {strFields(0), strFields(2), strFields(3), strFields(4), strFields(5), strFields(6), strFields(7), strFields(9), strFields(18), strFields(19)})
@@ -193,8 +210,17 @@ Public Class ExportTests
                                                f.dgScanBarcode.CurrentRowIndex = 0
                                                UiHelper.Tap(f.dgScanBarcode)
                                                f.btnDelete.PerformClick()
+                                               ' A share that cannot be reached shows the error and keeps the counts.
+                                               g_strExportFolderUNCPath = Path.Combine(m_strShare, "missing")
                                                f.btnDone.PerformClick()
                                            End Sub)
+        Using f As New frmScanItems
+            f.ShowDialog()
+        End Using
+        Assert.Contains("The network name cannot be found", UiHelper.Messages.Last())
+        Assert.Equal(1L, TestEnvironment.Query("SELECT COUNT(*) FROM tbStocktake").Rows(0)(0))
+        g_strExportFolderUNCPath = m_strShare
+        UiHelper.OnForm(Of frmScanItems)(Sub(f) f.btnDone.PerformClick())
         Using f As New frmScanItems
             f.ShowDialog()
         End Using
@@ -204,6 +230,33 @@ Public Class ExportTests
         Dim strLine As String = File.ReadAllLines(strFile).Single()
         Assert.Contains("HOSE01", strLine)
         Assert.Equal(0L, TestEnvironment.Query("SELECT COUNT(*) FROM tbStocktake").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub ScreensOpenActivateAndCloseOnADeviceWithoutTheScanner()
+        g_strDevice = "Other"
+        Dim lstErrors As New List(Of String)
+        Dim handler As New Threading.ThreadExceptionEventHandler(Sub(s, e) lstErrors.Add(e.Exception.Message))
+        AddHandler Application.ThreadException, handler
+        Try
+            For Each f As Form In New Form() {New frmLogin, New frmItems(True), New frmInventoryControl(True), New frmReceipt, New frmReceiptInput, New frmScanItems, New frmAssetsLookup(True)}
+                Using f
+                    f.Show()
+                    UiHelper.Pump(300)
+                    For Each strEvent In {"OnActivated", "OnDeactivate"}
+                        Try
+                            GetType(Form).GetMethod(strEvent, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {EventArgs.Empty})
+                        Catch ex As Reflection.TargetInvocationException
+                            lstErrors.Add(f.Name & "." & strEvent & ": " & ex.InnerException.Message)
+                        End Try
+                    Next
+                    f.Close()
+                End Using
+            Next
+        Finally
+            RemoveHandler Application.ThreadException, handler
+        End Try
+        Assert.Empty(lstErrors)
     End Sub
 
     <Fact>
@@ -217,14 +270,19 @@ Public Class ExportTests
                                               f.txtExportFolderReceipt.Text = "Receipt"
                                               f.txtExportFolderStocktake.Text = "Stocktake"
                                               UiHelper.Tap(f.btnExportContTest)
+                                              ' A server tried and not saved is dropped by Cancel.
+                                              f.txtDBPort.Text = "1"
+                                              UiHelper.Tap(f.btnDBTestConnection)
                                               f.btnCancel.PerformClick()
                                           End Sub)
+        Dim strSqlConnection As String = g_strSQLConnectionString
         Using f As New frmSettings
             f.ShowDialog()
         End Using
-        Assert.Equal(3, UiHelper.Messages.Count)
+        Assert.Equal(strSqlConnection, g_strSQLConnectionString)
+        Assert.Equal(4, UiHelper.Messages.Count)
         Assert.Contains("missing", UiHelper.Messages(0))
-        Assert.Equal({"Test Successfully!", "Test Successfully!"}, UiHelper.Messages.Skip(1).ToArray())
+        Assert.Equal({"Test Successfully!", "Test Successfully!", "Connection Failure!"}, UiHelper.Messages.Skip(1).ToArray())
         For Each strFolder In {"RIC", "Receipt", "Stocktake"}
             Assert.True(File.Exists(Path.Combine(m_strShare, strFolder, "Test.txt")))
         Next

@@ -77,6 +77,22 @@ Public Class KeypadAndUpdateTests
             Assert.Equal(2, server.Requests)
             Assert.Equal({"The remote server returned an error: (500) Internal Server Error."}, UiHelper.Messages.ToArray())
 
+            ' A file sent in chunks has no length and is downloaded all the same; launching it
+            ' needs the Windows CE shell, which is not here, and that error is shown.
+            Dim strDownload As String = Path.Combine(Path.GetDirectoryName(GetType(frmUpdateApp).Assembly.Location), "ValtatiaAppUpdate.cab")
+            File.Delete(strDownload)
+            server.StatusCode = 200
+            server.Chunked = True
+            Using f As New frmUpdateApp(True)
+                f.Show()
+                Assert.True(UiHelper.WaitFor(Function() f.btnUpdate.Visible, 15000))
+                f.btnUpdate.PerformClick()
+                UiHelper.WaitFor(Function() UiHelper.Messages.Count > 1, 15000)
+            End Using
+            Assert.Equal("CAB", File.ReadAllText(strDownload))
+            Assert.Contains("coredll", UiHelper.Messages.Last())
+            server.Chunked = False
+
             server.StatusCode = 200
             server.LastModified = New Date(2010, 1, 1)
             Using f As New frmUpdateApp(True)
@@ -84,7 +100,7 @@ Public Class KeypadAndUpdateTests
                 Assert.False(f.btnUpdate.Visible)
             End Using
         End Using
-        Assert.Equal(1, UiHelper.Messages.Count)
+        Assert.Equal(2, UiHelper.Messages.Count)
     End Sub
 
 End Class

@@ -10,6 +10,8 @@ Public Class SyncTests
         File.WriteAllText(strItems, """DFES"",""FM"",""ITEM1"",""Hose, 30m"",""B1"",""10"",""EA""" & vbCrLf &
                                     """DFES"",""FM"",""ITEM2"",""Ladder"",""B2"",""1"",""EA""" & vbCrLf)
         File.WriteAllText(strLinks, """DFES"",""CC1"",""260"",""F1"",""P1"",""Stores"",""""" & vbCrLf)
+        ' A file named after no local table is passed over.
+        File.WriteAllText(Path.Combine(g_strDeviceMasterListDir, "tbUnknown.csv"), """X""" & vbCrLf)
         ' tbConfig starts with the database's creation time: the files are from an hour before.
         File.SetLastWriteTime(strItems, Date.Now.AddHours(-1))
         File.SetLastWriteTime(strLinks, Date.Now.AddHours(-1))
@@ -34,6 +36,16 @@ Public Class SyncTests
         Assert.Equal(1L, TestEnvironment.Query("SELECT COUNT(*) FROM tbItem").Rows(0)(0))
         Assert.Equal(2L, TestEnvironment.Query("SELECT COUNT(*) FROM tbValidAccountLink").Rows(0)(0))
         Assert.Empty(UiHelper.Messages)
+
+        ' A line with more fields than the table has columns fails the file, and the rows that
+        ' were there stay.
+        File.AppendAllText(strItems, """DFES"",""FM"",""ITEM3"",""Axe"",""B3"",""1"",""EA"",""extra""" & vbCrLf)
+        File.SetLastWriteTime(strItems, Date.Now.AddMinutes(2))
+        Directory.CreateDirectory(g_strDeviceIndicateSyncDir)
+        g_tmrSyncDetect_Tick(Nothing, EventArgs.Empty)
+
+        Assert.Single(UiHelper.Messages)
+        Assert.Equal(1L, TestEnvironment.Query("SELECT COUNT(*) FROM tbItem").Rows(0)(0))
     End Sub
 
 End Class

@@ -18,8 +18,8 @@ Public Module TestEnvironment
         g_strDeviceAssetDir = strFolder & "/Asset"
         g_strDeviceRFIDTagDir = strFolder & "/RFIDTag"
         g_tmrSyncDetect = New Timer With {.Interval = 5000}
-        ' The start's update check finds no newer version and closes by itself. The program checks
-        ' once a run and leaves each response open, so the tests lift the connection limit.
+        ' The start's update check finds no newer version and closes by itself. The program leaves
+        ' the response of a refused download open, so the tests lift the connection limit.
         Net.ServicePointManager.DefaultConnectionLimit = 1000
         If s_UpdateServer Is Nothing Then s_UpdateServer = New UpdateServer(New Date(2000, 1, 1))
         g_AppSettings.SoftwareUpdateURL = s_UpdateServer.Url

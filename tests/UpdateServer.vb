@@ -10,6 +10,10 @@ Public Class UpdateServer
     Public ReadOnly Url As String
     Public LastModified As Date
     Public StatusCode As Integer = 200
+    ''' <summary>
+    ''' Sends the file in chunks, with no Content-Length.
+    ''' </summary>
+    Public Chunked As Boolean
     Public Requests As Integer
 
     Public Sub New(ByVal dtLastModified As Date)
@@ -33,7 +37,7 @@ Public Class UpdateServer
             ctx.Response.StatusCode = StatusCode
             Dim bytBody As Byte() = Text.Encoding.ASCII.GetBytes("CAB")
             ctx.Response.AddHeader("Last-Modified", LastModified.ToUniversalTime().ToString("R"))
-            ctx.Response.ContentLength64 = bytBody.Length
+            If Chunked Then ctx.Response.SendChunked = True Else ctx.Response.ContentLength64 = bytBody.Length
             ctx.Response.OutputStream.Write(bytBody, 0, bytBody.Length)
             ctx.Response.Close()
         Catch ex As Exception
