@@ -100,9 +100,11 @@ Public Class CentralServerTests
                                        End Sub)
         ' A password set in AppSettings.xml takes the built-in one's place.
         g_AppSettings.AdminPassword = "<CHANGED_PASSWORD>"
+        Dim blnBuiltInRefused As Boolean
         UiHelper.OnForm(Of frmAdminPass)(Sub(f)
                                                f.txtPassword.Text = "<ADMIN_PASSWORD>"
                                                f.btnOk.PerformClick()
+                                               blnBuiltInRefused = f.DialogResult = DialogResult.None
                                                f.txtPassword.Text = "<CHANGED_PASSWORD>"
                                                f.btnOk.PerformClick()
                                            End Sub)
@@ -126,6 +128,7 @@ Public Class CentralServerTests
             f.ShowDialog()
         End Using
 
+        Assert.True(blnBuiltInRefused)
         Assert.Equal({"Wrong password.", "Connection Successful!", "Connection Failure!", "Connection Successful!", "Saved successfully!"}, UiHelper.Messages.ToArray())
         Assert.Equal("0", strInsertCount)
         Assert.Equal("2", strQueryCount)
