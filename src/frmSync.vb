@@ -71,9 +71,8 @@ Public Class frmSync
         End Select
 
         If g_tbConfig.Rows.Count > 0 Then
-            Dim TempData As Object = g_tbConfig.Rows(0)(fieldName)
             ' A null value means never synced, so the file counts as changed.
-            If TempData IsNot DBNull.Value Then
+            If g_tbConfig.Rows(0)(fieldName) IsNot DBNull.Value Then
                 lastWriteTime = CDate(g_tbConfig.Rows(0)(fieldName))
             Else
                 lastWriteTime = Date.Now.AddYears(-5)
@@ -96,15 +95,12 @@ Public Class frmSync
         Try
             ' Create an instance of StreamReader to read from a file.
             Using sr As StreamReader = New StreamReader(strFilePath)
-                Dim s As String
                 ' Read the lines from the file until the end 
                 ' of the file is reached.
-                Dim row() As Char = New Char(4096) {}
                 Dim strBuild As New Text.StringBuilder
-                Dim intSize As Integer = 0
                 Dim intCount As Integer = 0
-                Dim Exp As String = ""
-                Dim Exps() As String
+                Dim strContent As String = ""
+                Dim strLines() As String
                 Cursor.Current = Cursors.WaitCursor
                 Do Until sr.EndOfStream
                     strBuild.Append(sr.ReadLine() & vbCrLf)
@@ -112,13 +108,13 @@ Public Class frmSync
                 Cursor.Current = Cursors.Default
                 sr.Dispose()
                 sr.Close()
-                Exp = strBuild.ToString
+                strContent = strBuild.ToString
                 ' Lines were joined with CRLF, so each piece after the first starts with LF and
                 ' the last piece is only LF; the trim check skips it and Trim drops the leading
                 ' LF.
-                Exps = Exp.Split(vbCr)
+                strLines = strContent.Split(vbCr)
 
-                intCount = Exps.Length
+                intCount = strLines.Length
                 If intCount > 0 Then
                     Try
                         Using MySQLCEConnection As New SqlCeConnection(g_strConnectionString)
@@ -142,22 +138,20 @@ Public Class frmSync
 
                             Using MySQLCEResultSet As SqlCeResultSet = MySQLCECommand.ExecuteResultSet(ResultSetOptions.Updatable)
                                 For intRow As Integer = 0 To intCount - 1
-                                    Dim row1 As String = Exps(intRow)
+                                    Dim strLine As String = strLines(intRow)
 
                                     'If the line is not a empty line, insert it into mobile
-                                    If row1.Trim.Length > 0 Then
-                                        Dim agx() As String
+                                    If strLine.Trim.Length > 0 Then
+                                        Dim strFields() As String
                                         ' Fields must all be double-quoted; commas inside quotes
                                         ' survive. "A1","Cash, petty" gives A1 and Cash, petty.
                                         ' Field i fills column i, so CSV order must match table
                                         ' column order.
-                                        agx = System.Text.RegularExpressions.Regex.Split(row1, Chr(34) & "," & Chr(34))
-                                        Dim intlength As Integer = agx.Length
+                                        strFields = System.Text.RegularExpressions.Regex.Split(strLine, Chr(34) & "," & Chr(34))
                                         Dim updRec As SqlCeUpdatableRecord = MySQLCEResultSet.CreateRecord
 
-                                        For i As Integer = 0 To intlength - 1
-                                            Dim aaa As String = agx(i)
-                                            updRec.SetValue(i, aaa.Replace(Chr(34), "").Trim)
+                                        For i As Integer = 0 To strFields.Length - 1
+                                            updRec.SetValue(i, strFields(i).Replace(Chr(34), "").Trim)
                                         Next
                                         MySQLCEResultSet.Insert(updRec)
 
