@@ -33,10 +33,8 @@ Public Class Form1
 			Dim username As String = txtUsername.Text.Trim
 			Dim password As String = txtPassword.Text.Trim
 			Dim strUNCPath As String = txtSharedFolder.Text.Trim
-			' "REM" must stay equal to the name in the write path in btnSaveFile_Click and to
-			' g_strLocalDriveMapName.
-			Dim strLocalDeivceName As String = "REM"
-			Network.MapDrive(IntPtr.Zero, strUNCPath, strLocalDeivceName, username, password)
+			Dim strLocalDeviceName As String = g_strLocalDriveMapName
+			Network.MapDrive(IntPtr.Zero, strUNCPath, strLocalDeviceName, username, password)
 			MessageBox.Show("OK")
 
 		Catch ex As Exception
@@ -51,11 +49,11 @@ Public Class Form1
 			Dim username As String
 			Dim password As String
 			Dim strUNCPath As String
-			Dim strLocalDeivceName As String
+			Dim strLocalDeviceName As String
 			Try
 				' Drops any earlier REM mapping so the map below does not fail as already in use.
 				' The error raised when nothing is mapped is swallowed.
-				Network.Disconnect("REM", True)
+				Network.Disconnect(g_strLocalDriveMapName, True)
 			Catch ex As Exception
 
 			End Try
@@ -63,9 +61,9 @@ Public Class Form1
 			username = txtUsername.Text.Trim
 			password = txtPassword.Text.Trim
 			strUNCPath = txtSharedFolder.Text.Trim
-			strLocalDeivceName = "REM"
+			strLocalDeviceName = g_strLocalDriveMapName
 
-			Network.MapDrive(IntPtr.Zero, strUNCPath, strLocalDeivceName, username, password)
+			Network.MapDrive(IntPtr.Zero, strUNCPath, strLocalDeviceName, username, password)
 
 			' This path resolves only through the REM mapping made just above. A failed map throws
 			' first and skips the write.
@@ -83,8 +81,8 @@ Public Class Form1
 
 	Private Sub btnGetRemoteSharedName_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnGetRemoteSharedName.Click
 		Try
-			' Queries the "REM" name this form maps.
-			Dim strRemoteSharedName As String = Network.GetRemoteName("REM")
+			' Queries the name this form maps.
+			Dim strRemoteSharedName As String = Network.GetRemoteName(g_strLocalDriveMapName)
 			MessageBox.Show(strRemoteSharedName)
 
 		Catch ex As Exception

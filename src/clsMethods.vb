@@ -88,7 +88,7 @@ Public Class clsMethods
 
         'UnMap drive 
         Try
-            Network.Disconnect("REM", True)
+            Network.Disconnect(g_strLocalDriveMapName, True)
         Catch ex As Exception
         End Try
 
@@ -101,7 +101,7 @@ Public Class clsMethods
         strPassword = g_strExportFolderPassword
         strRootPath = g_strExportFolderUNCPath
 
-        Network.MapDrive(IntPtr.Zero, strRootPath, "REM", strUsername, strPassword)
+        Network.MapDrive(IntPtr.Zero, strRootPath, g_strLocalDriveMapName, strUsername, strPassword)
 
         '****************************
         'Create csv file 

@@ -71,7 +71,7 @@ Public Class clsSettings
     Public Shared ReadOnly Property SettingsFile() As String
         Get
             Dim strPath As String = Path.GetDirectoryName(Assembly.GetExecutingAssembly().GetModules()(0).FullyQualifiedName)
-            Dim strFile As String = strPath & "\AppSettings.xml"
+            Dim strFile As String = strPath & "\" & g_AppSettingFileName
             Return strFile
         End Get
     End Property

@@ -299,7 +299,7 @@ Public Class frmSettings
     End Sub
 
     Private Sub btnExportTest_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExportTest.Click
-        Dim dosLocalName As String = "REM"
+        Dim dosLocalName As String = g_strLocalDriveMapName
         Dim strUNCPath As String = txtExportUNCPath.Text.Trim
         Dim strDomain As String = txtExportDomain.Text.Trim
         Dim strUsername As String = txtExportUsername.Text.Trim
@@ -340,11 +340,11 @@ Public Class frmSettings
             Me.lblExportContStatus.Visible = True
             Application.DoEvents()
             Try
-                Network.Disconnect("REM", True)
+                Network.Disconnect(g_strLocalDriveMapName, True)
             Catch ex As Exception
 
             End Try
-            Network.MapDrive(IntPtr.Zero, strUNCPath, "REM", strDomain & "\" & strUsername, strPassword)
+            Network.MapDrive(IntPtr.Zero, strUNCPath, g_strLocalDriveMapName, strDomain & "\" & strUsername, strPassword)
             ' Folder names are joined directly onto g_strExportFolderRootPath, so any separator
             ' must be in the root path or the folder text. The test stops at the first folder that
             ' fails, and any Test.txt files already written stay in place. An existing Test.txt is

@@ -4,8 +4,7 @@ Module mdlDeclaration
 	Public Const g_AppSettingFileName As String = "AppSettings.xml"
 	Public Const g_AdminPassword As String = "<ADMIN_PASSWORD>"
 	''' <summary>
-	''' Must match the name inside g_strExportFolderRootPath and the name Form1 maps, or export
-	''' paths miss the share.
+	''' Must match the name inside g_strExportFolderRootPath, or export paths miss the share.
 	''' </summary>
 	Public Const g_strLocalDriveMapName As String = "REM"
 	''' <summary>
