@@ -31,7 +31,7 @@ Public Class frmItems
     Private m_myStatusNotifyHandler As EventHandler = Nothing  'To store status delegate
     Private m_FormActivatedEventHandler As EventHandler = Nothing
     Private m_myFormDeactivatedEventHandler As EventHandler = Nothing
-    Private prevState As Symbol.Barcode.States = CType(7, Symbol.Barcode.States)
+    Private prevState As Symbol.Barcode.States = Symbol.Barcode.States.SUSPEND
 #End Region
 
     Private Sub InitialScanner()
@@ -87,7 +87,7 @@ Public Class frmItems
                     m_myScanAPI.StopRead()
                     m_myScanAPI.StartRead(False)
                 End If
-            Case CType(2, States)
+            Case States.IDLE
             Case States.DISABLED
                 ' Nothing to do! The API disables the Reader each time a read, whether good or bad (and error codes too) is about to be returned before Enabling again before sending the read to the above layers
         End Select
@@ -124,7 +124,7 @@ Public Class frmItems
 
             ' Other results also leave the read stopped until the form is activated again.
             Case Else
-                msg = "Read Failed" & Chr(10) & "Result = " & myReaderData.Result.ToString
+                msg = "Read Failed" & vbLf & "Result = " & myReaderData.Result.ToString
                 MessageBox.Show(msg)
         End Select
 

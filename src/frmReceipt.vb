@@ -89,7 +89,7 @@ Public Class frmReceipt
     End Sub
 
     ' Create the new status notify event handler.
-    Private prevState As Symbol.Barcode.States = 7
+    Private prevState As Symbol.Barcode.States = Symbol.Barcode.States.SUSPEND
     Private Sub myReader_StatusNotify(ByVal Sender As Object, ByVal e As EventArgs)
 
         ' Add your scanner code here.

@@ -91,7 +91,7 @@ Public Class frmReceiptInput
         End If
     End Sub
 
-    Dim prevState As States = 7
+    Dim prevState As States = States.SUSPEND
     Private Sub myReader_ReadNotify(ByVal Sender As Object, ByVal e As EventArgs)
         ' Same marshalling as the status handler. The stored delegate points back to this method.
         If Me.InvokeRequired = True Then
@@ -117,7 +117,7 @@ Public Class frmReceiptInput
                     m_myScanAPI.StopRead()
                     m_myScanAPI.StartRead(False)
                 Case Else
-                    Dim strMessage As String = "Read Failed" & Chr(10) & "Result = " + tmpReaderData.Result.ToString
+                    Dim strMessage As String = "Read Failed" & vbLf & "Result = " + tmpReaderData.Result.ToString
                     MessageBox.Show(strMessage)
             End Select
         End If
