@@ -110,7 +110,7 @@ Public Class UpgradeField
 
         Dim strText As String
 
-        strText = "[" & FieldName & "] " & CType(FieldType, SqlDbType).ToString().ToUpper()
+        strText = "[" & FieldName & "] " & FieldType.ToString().ToUpper()
         If PrecisionSpecified And ScaleSpecified Then
             strText = strText & "(" & Precision & "," & Scale & ")"
         ElseIf PrecisionSpecified And Not ScaleSpecified Then
@@ -166,7 +166,7 @@ Public Class UpgradeField
 
         Dim strText As String
 
-        strText = "[" & FieldName & "] " & CType(FieldType, SqlDbType).ToString().ToUpper()
+        strText = "[" & FieldName & "] " & FieldType.ToString().ToUpper()
         If PrecisionSpecified And ScaleSpecified Then
             strText = strText & "(" & Precision & "," & Scale & ")"
         ElseIf PrecisionSpecified And Not ScaleSpecified Then
@@ -223,7 +223,7 @@ Public Class UpgradeField
     Friend Function CompareColumn(ByVal drColDef As DataRow) As Boolean
 
         If FieldType = SqlDbType.Variant And Not CStr(drColDef("datatype")) = "sql_variant" Then Return False
-        If FieldType <> SqlDbType.Variant AndAlso Not CStr(drColDef("datatype")) = CType(FieldType, SqlDbType).ToString().ToLower() Then Return False
+        If FieldType <> SqlDbType.Variant AndAlso Not CStr(drColDef("datatype")) = FieldType.ToString().ToLower() Then Return False
         Select Case FieldType
             Case SqlDbType.BigInt, _
                     SqlDbType.Bit, _

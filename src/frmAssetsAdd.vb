@@ -274,7 +274,7 @@ Public Class frmAssetsAdd
             'This ensures that you collect all messages read.
             '(WRONG)myRFIDReader.actions.Inventory.Stop();myRFIDReader.actions.GetReadTags(100);//Has issues
             '(RIGHT)myRFIDReader.actions.GetReadTags(100);myRFIDReader.actions.Inventory.Stop();//Does not have issues
-            tagsBuffered = m_ReaderAPI.Actions.GetReadTags(CInt(1000) / 1)
+            tagsBuffered = m_ReaderAPI.Actions.GetReadTags(1000)
             ' Only the first tag that is not g_strRFIDIgnoreTag is used. Any other tags in the
             ' same batch are dropped.
             If tagsBuffered.Length > 0 Then
@@ -537,16 +537,16 @@ Public Class frmAssetsAdd
             strLongDesc = txtLongDesc.Text.Trim
             ' The & "" turns a Nothing SelectedValue into an empty string, so the Length checks
             ' below do not fail.
-            strAssetStatus = CStr(cboStatus.SelectedValue & "")
-            strWorkArea = CStr(cboWorkArea.SelectedValue & "")
-            strCriticalFactor = CStr(cboCritcalFactor.SelectedValue & "")
-            strCostCenter = CStr(cboCostCenter.SelectedValue & "")
-            strAssetCode = CStr(cboAssetCode.SelectedValue & "")
+            strAssetStatus = cboStatus.SelectedValue & ""
+            strWorkArea = cboWorkArea.SelectedValue & ""
+            strCriticalFactor = cboCritcalFactor.SelectedValue & ""
+            strCostCenter = cboCostCenter.SelectedValue & ""
+            strAssetCode = cboAssetCode.SelectedValue & ""
             strLocationNo = txtLocation.Text.Trim
             strParentAssetNo = txtParentAssetNo.Text.Trim
-            strAssetGroupCode = CStr(cboAssetGroupCode.SelectedValue & "")
-            strManufacturer = CStr(cboManufacturer.SelectedValue & "")
-            strModelNo = CStr(cboModelNo.SelectedValue & "")
+            strAssetGroupCode = cboAssetGroupCode.SelectedValue & ""
+            strManufacturer = cboManufacturer.SelectedValue & ""
+            strModelNo = cboModelNo.SelectedValue & ""
             strSerialNo = txtSerialNo.Text.Trim
             dcStartDate = dtpCommissionDate.Value
             ' The end date is always the commission date plus 10 years. For example, a commission
@@ -554,7 +554,7 @@ Public Class frmAssetsAdd
             dcEndDate = dtpCommissionDate.Value.AddYears(10)
             strStartDate = dcStartDate.ToString("dd/MM/yyyy")
             strEndDate = dcEndDate.ToString("dd/MM/yyyy")
-            strWorkGroupNo = CStr(cboWorkGroup.SelectedValue & "")
+            strWorkGroupNo = cboWorkGroup.SelectedValue & ""
             strRFIDNo = txtRFIDNo.Text.Trim
 
             If strAssetNo.Length = 0 Then

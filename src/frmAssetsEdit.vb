@@ -23,7 +23,7 @@ Public Class frmAssetsEdit
             drRow = dtTable.Rows(0)
             ' Appending "" turns DBNull into an empty string, which is left empty rather than
             ' padded.
-            strValue = CStr(drRow.Item("WorkAreaNo") & "")
+            strValue = drRow.Item("WorkAreaNo") & ""
             If strValue.Trim.Length > 0 Then
                 ' Pads to two digits, e.g. 5 becomes 05, so it is compared in the same form as the
                 ' combo values.

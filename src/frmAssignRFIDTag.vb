@@ -164,7 +164,7 @@ Public Class frmAssignRFIDTag
         m_SelectedTagID = strCurrentRFID
         m_WriteParams = New Symbol.RFID3.TagAccess.WriteAccessParams
 
-        m_WriteParams.AccessPassword = UInt32.Parse(Convert.ToString(0), System.Globalization.NumberStyles.HexNumber)
+        m_WriteParams.AccessPassword = UInt32.Parse(CStr(g_intRFIDAccessPassword), System.Globalization.NumberStyles.HexNumber)
         m_WriteParams.MemoryBank = MEMORY_BANK.MEMORY_BANK_EPC
         ' ByteOffset 4 skips the first two words of the EPC bank (CRC and PC), so the write lands
         ' on the EPC itself. 12 bytes is a 96-bit EPC.
@@ -176,7 +176,7 @@ Public Class frmAssignRFIDTag
         Dim arrHexBytes(m_WriteParams.WriteDataLength - 1) As Byte
         ' Each pass fills two bytes from four hex characters, so strNewRFID must hold at least 24
         ' hex characters or Substring or Byte.Parse throws.
-        For i = 0 To CType(m_WriteParams.WriteDataLength, Long) - 1 Step 2
+        For i = 0 To m_WriteParams.WriteDataLength - 1 Step 2
             arrHexBytes(i) = Byte.Parse(strNewRFID.Substring(i * 2, 2), System.Globalization.NumberStyles.HexNumber)
             arrHexBytes(i + 1) = Byte.Parse(strNewRFID.Substring((i + 1) * 2, 2), System.Globalization.NumberStyles.HexNumber)
         Next
@@ -252,7 +252,7 @@ Public Class frmAssignRFIDTag
             intNoOfCounts = dtb.Rows.Count
 
             Dim txtStr As New System.Text.StringBuilder
-            Dim strDeli As String = Chr(44) '","
+            Dim strDeli As String = ","
             Dim strLine As String = ""
 
             strLine &= """TagID""" & strDeli

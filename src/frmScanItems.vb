@@ -346,7 +346,7 @@ Public Class frmScanItems
     Private Sub DefaultValues()
         Try
             Me.txtBarcode.Text = ""
-            Me.txtQuantity.Text = CType(0, String)
+            Me.txtQuantity.Text = "0"
             Me.lblItemDesc.Text = "Unknown"
             m_justScannedBinLocation = ""
             Me.txtBarcode.SelectAll()

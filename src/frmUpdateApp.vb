@@ -146,9 +146,9 @@ Public Class frmUpdateApp
         Marshal.Copy(Encoding.Unicode.GetBytes(strFullDownloadFileName), 0, ptr, nBufferLen - 2)
 
         Dim ex As New SHELLEXECUTEEX
-        ex.cbSize = Convert.ToUInt32(60)
-        ex.dwHotKey = Convert.ToUInt32(0)
-        ex.fMask = Convert.ToUInt32(0)
+        ex.cbSize = 60
+        ex.dwHotKey = 0
+        ex.fMask = 0
         ex.hIcon = IntPtr.Zero
         ex.hInstApp = IntPtr.Zero
         ex.hProcess = IntPtr.Zero
@@ -202,8 +202,8 @@ Public Class frmUpdateApp
             Exit Sub
         End Try
 
-        dataBuffer = New Byte(65536) {}
-        maxVal = Fix(m_resp.ContentLength)
+        dataBuffer = New Byte(DataBlockSize) {}
+        maxVal = m_resp.ContentLength
         pbProgress.Invoke(New System.EventHandler(AddressOf SetProgressMax))
 
         m_fs = New FileStream(GetCurrentDirectory() & "\" & m_strDownloadFileName, FileMode.Create)
