@@ -10,7 +10,7 @@ Public Class clsMethods
     ''' </summary>
     Public Shared Function GetSQLServerDetails(ByVal strConn As String) As clsSQLServerDetails
 
-        Dim DeviceObject As clsSQLServerDetails = New clsSQLServerDetails
+        Dim objSQLServerDetails As clsSQLServerDetails = New clsSQLServerDetails
         Dim strDataArray() As String
         Dim strDatabaseArray() As String
         Dim strSQLServerArray() As String
@@ -49,14 +49,14 @@ Public Class clsMethods
 
         strPortArray = Split(strSQLServerArray(1), ",")
 
-        DeviceObject.SQLServerName = strPortArray(0)
-        DeviceObject.SQLPort = strPortArray(1)
+        objSQLServerDetails.SQLServerName = strPortArray(0)
+        objSQLServerDetails.SQLPort = strPortArray(1)
 
-        DeviceObject.SQLDatabaseName = strDatabaseArray(1)
-        DeviceObject.SQLUsername = strUsernameArray(1)
-        DeviceObject.SQLPassword = strPasswordArray(1)
+        objSQLServerDetails.SQLDatabaseName = strDatabaseArray(1)
+        objSQLServerDetails.SQLUsername = strUsernameArray(1)
+        objSQLServerDetails.SQLPassword = strPasswordArray(1)
 
-        Return DeviceObject
+        Return objSQLServerDetails
 
     End Function
 

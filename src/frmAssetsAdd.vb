@@ -62,7 +62,7 @@ Public Class frmAssetsAdd
         cboStatus.ValueMember = "AssetStatusNo"
     End Sub
 
-    Private Sub LoadWorkAera()
+    Private Sub LoadWorkArea()
         Dim dt As DataTable
         Dim dr As DataRow
 
@@ -479,7 +479,7 @@ Public Class frmAssetsAdd
             System.Windows.Forms.Application.DoEvents()
 
             LoadAssetStatus()
-            LoadWorkAera()
+            LoadWorkArea()
             LoadCriticalFactor()
             LoadCostCenter()
             LoadAssetCode()

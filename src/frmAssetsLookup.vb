@@ -392,12 +392,12 @@ Public Class frmAssetsLookup
             Dim tagDataArray As TagData() = m_ReaderAPI.Actions.GetReadTags(1000)
 
             If tagDataArray.Length > 0 Then
-                Dim ID As TagData
-                For Each ID In tagDataArray
-                    If ID.TagID = g_strRFIDIgnoreTag Then
+                Dim tagItem As TagData
+                For Each tagItem In tagDataArray
+                    If tagItem.TagID = g_strRFIDIgnoreTag Then
                         'Do nothing
                     Else
-                        Dim strTagID As String = ID.TagID
+                        Dim strTagID As String = tagItem.TagID
                         ' Inventory stops before the write and the search. The Finally block
                         ' starts it again whether or not a tag was handled or an error occurred.
                         Call StopReading()

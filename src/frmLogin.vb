@@ -222,10 +222,10 @@ Public Class frmLogin
                 Exit Sub
             End If
             '-----------------------------------------------------------------
-            Dim strSQLReqID As String = clsDBRequestor.GetRequestorSQL(strUsername)
-            ' An empty SQL string means no requestor matched the code; it shows the same message
+            Dim strRequestorName As String = clsDBRequestor.GetRequestorSQL(strUsername)
+            ' An empty name means no requestor matched the code; it shows the same message
             ' as a wrong password.
-            If strSQLReqID.Trim.Length = 0 Then
+            If strRequestorName.Trim.Length = 0 Then
                 MessageBox.Show("Invalid Login Code or Password.", "Warning")
                 Exit Sub
             End If
@@ -233,7 +233,7 @@ Public Class frmLogin
             If strPassword = g_strLoginPassword Then
                 g_strLoginID = strUsername
                 g_strRequestorID = strUsername
-                g_strRequestorName = strSQLReqID
+                g_strRequestorName = strRequestorName
                 ' Setting DialogResult closes the dialog, and Closing then releases the scanner.
                 Me.DialogResult = Windows.Forms.DialogResult.OK
             Else

@@ -11,9 +11,9 @@ Module mdlMain
 
         assy = [Reflection].Assembly.GetExecutingAssembly()
 
-        Dim a As String = assy.FullName
+        Dim strFullName As String = assy.FullName
 
-        Dim parts() As String = a.Split(","c)
+        Dim parts() As String = strFullName.Split(","c)
 
         g_strAssemblyVersion = parts(0)
         g_strAssemblyVersion = parts(1)

@@ -544,7 +544,7 @@ Module mdlSQLCE
 
 #Region "Create Database Routines"
 
-    Public Sub SQLCECreateDatabase(ByVal strPath As String, ByVal strNameAndPath As String, ByVal g_strConnectionString As String)
+    Public Sub SQLCECreateDatabase(ByVal strPath As String, ByVal strNameAndPath As String, ByVal strConnectionString As String)
         ' Create mobile database
         Dim mySQLCEDB As SqlCeEngine = Nothing
 
@@ -554,7 +554,7 @@ Module mdlSQLCE
             Else
                 System.IO.Directory.CreateDirectory(strPath)
                 ' Create database
-                mySQLCEDB = New SqlCeEngine(g_strConnectionString)
+                mySQLCEDB = New SqlCeEngine(strConnectionString)
                 mySQLCEDB.CreateDatabase()
             End If
         Catch ex As SqlCeException
@@ -569,7 +569,7 @@ Module mdlSQLCE
 
 #Region "Check Table Routines"
     ' tests for the existence of a table
-    Public Function SQLCECheckTableExists(ByVal strTableName As String, ByVal g_strConnectionString As String) As Boolean
+    Public Function SQLCECheckTableExists(ByVal strTableName As String, ByVal strConnectionString As String) As Boolean
         Dim result As Boolean
         Dim RecordCount As Integer
         Dim myDataSet As New DataSet
@@ -597,14 +597,14 @@ Module mdlSQLCE
 
 #Region "Delete Database Routines"
 
-    Public Sub SQLCEDeleteTableRecords(ByVal strTableName As String, ByVal g_strConnectionString As String)
+    Public Sub SQLCEDeleteTableRecords(ByVal strTableName As String, ByVal strConnectionString As String)
         ' Delete all records in mobile table 
         Dim strSQL As String
-        Dim mySQLConnection As New SqlCeConnection(g_strConnectionString)
+        Dim mySQLConnection As New SqlCeConnection(strConnectionString)
 
         Try
             strSQL = "DELETE " & strTableName
-            SQLCEExecuteSQLStatement(strSQL, g_strConnectionString)
+            SQLCEExecuteSQLStatement(strSQL, strConnectionString)
 
         Catch ex As SqlCeException
             MessageBox.Show(ex.Message)
@@ -612,11 +612,11 @@ Module mdlSQLCE
         End Try
     End Sub
 
-    Public Sub SQLCEDropTable(ByVal strTable As String, ByVal g_strConnectionString As String)
+    Public Sub SQLCEDropTable(ByVal strTable As String, ByVal strConnectionString As String)
         Try
-            If System.IO.File.Exists(g_strDatabaseFile) = True And SQLCECheckTableExists(strTable, g_strConnectionString) = True Then
-                If SQLCECheckTableExists(strTable, g_strConnectionString) Then
-                    Dim sms_conn As New SqlCeConnection(g_strConnectionString)
+            If System.IO.File.Exists(g_strDatabaseFile) = True And SQLCECheckTableExists(strTable, strConnectionString) = True Then
+                If SQLCECheckTableExists(strTable, strConnectionString) Then
+                    Dim sms_conn As New SqlCeConnection(strConnectionString)
                     sms_conn.Open()
                     Dim strSQL As String = "DROP TABLE " & strTable
                     Dim sms_cmd As New SqlCeCommand(strSQL, sms_conn)
@@ -636,7 +636,7 @@ Module mdlSQLCE
 
 #Region "Execute SQL, Returns DataTable, DataSet, Reader, ResultSet"
 
-    Public Function SQLCEExecuteSQLStatement(ByVal strSQL As String, ByVal g_strConnectionString As String) As Integer
+    Public Function SQLCEExecuteSQLStatement(ByVal strSQL As String, ByVal strConnectionString As String) As Integer
         ' For 'InsertSQL' and 'DeleteSQL' and CREATE TABLE
         Dim intRowsAffected As Integer = 0
 
@@ -644,7 +644,7 @@ Module mdlSQLCE
             ' Check if database file exists
             If System.IO.File.Exists(g_strDatabaseFile) Then
                 ' Open database connection & Execute SQL
-                Using sms_conn As New SqlCeConnection(g_strConnectionString)
+                Using sms_conn As New SqlCeConnection(strConnectionString)
                     sms_conn.Open()
                     Using sms_cmd As New SqlCeCommand(strSQL, sms_conn)
                         sms_cmd.CommandType = CommandType.Text
@@ -728,7 +728,7 @@ Module mdlSQLCE
         Return Nothing
     End Function
 
-    Public Function SQLCEExecuteReader(ByVal strSQL As String, ByVal g_strConnectionString As String) As Object
+    Public Function SQLCEExecuteReader(ByVal strSQL As String, ByVal strConnectionString As String) As Object
 
         Dim mySQLConnection As SqlCeConnection = Nothing
         Dim SQLCommand As SqlCeCommand = Nothing
@@ -738,7 +738,7 @@ Module mdlSQLCE
 
         Try
             ' open database connection
-            mySQLConnection = New SqlCeConnection(g_strConnectionString)
+            mySQLConnection = New SqlCeConnection(strConnectionString)
             mySQLConnection.Open()
             SQLCommand = New SqlCeCommand(strSQL, mySQLConnection)
             SQLCommand.CommandType = CommandType.Text

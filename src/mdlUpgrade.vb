@@ -27,7 +27,7 @@ Module mdlUpgrade
             For Each uvVersion As UpgradeVersion In (From uvItem As UpgradeVersion In udDatabase.Versions _
                                                           Order By uvItem.Version)
                 If uvVersion.Version > vCurVersion Then
-                    ApplyUpgradeUpgrade(scConnection, uvVersion)
+                    ApplyUpgradeVersion(scConnection, uvVersion)
                     vCurVersion = uvVersion.Version
                     ' The version is written after each step, not once at the end. If a later step
                     ' throws, the earlier steps stay recorded and are skipped next time. The
@@ -83,7 +83,7 @@ Module mdlUpgrade
     ''' The table list is read once per step. Each table should appear at most once in a step,
     ''' because a table created earlier in the same step is not in this list.
     ''' </summary>
-    Private Sub ApplyUpgradeUpgrade(ByVal scConnection As SqlCeConnection, ByVal uvVersion As UpgradeVersion)
+    Private Sub ApplyUpgradeVersion(ByVal scConnection As SqlCeConnection, ByVal uvVersion As UpgradeVersion)
 
         Dim lstTableNames As List(Of String) = GetListOfTables(scConnection)
         Dim dtTableDesc As DataTable
