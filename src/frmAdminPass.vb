@@ -45,7 +45,5 @@ Public Class frmAdminPass
     End Sub
 
     Private Sub frmAdminPass_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim x As String = txtPassword.Location.X
-        Dim y As String = txtPassword.Location.Y
     End Sub
 End Class

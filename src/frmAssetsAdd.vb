@@ -328,7 +328,7 @@ Public Class frmAssetsAdd
     End Sub
 
     Friend Sub NotifyUser(ByVal notificationMessage As String, ByVal notificationSource As String)
-        Dim result As DialogResult = MessageBox.Show(notificationMessage, notificationSource)
+        MessageBox.Show(notificationMessage, notificationSource)
     End Sub
 
     Public Sub EmitSuccess()

@@ -199,8 +199,7 @@ Public Class frmAssetsEdit
     End Sub
 
     Friend Sub NotifyUser(ByVal notificationMessage As String, ByVal notificationSource As String)
-
-        Dim dr As DialogResult = MessageBox.Show(notificationMessage, notificationSource)
+        MessageBox.Show(notificationMessage, notificationSource)
     End Sub
 
     Public Sub EmitSuccess()

@@ -373,7 +373,6 @@ Public Class frmAssetsLookup
             m_ReaderAPI.Actions.Inventory.Stop()
         Catch ex As System.Exception
             'this error is expected when the stop command is aborted by the reader being disconnnected
-            Dim ex2 As System.Exception = ex
         End Try
     End Sub
 
@@ -439,9 +438,7 @@ Public Class frmAssetsLookup
 
     ' Propagate notifications to user
     Friend Sub NotifyUser(ByVal notificationMessage As String, ByVal notificationSource As String)
-        Dim eventResponse As DialogResult
-
-        eventResponse = MessageBox.Show(notificationMessage, notificationSource)
+        MessageBox.Show(notificationMessage, notificationSource)
     End Sub
 
     Public Sub EmitSuccess()

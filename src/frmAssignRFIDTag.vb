@@ -140,8 +140,7 @@ Public Class frmAssignRFIDTag
 
     Friend Sub NotifyUser(ByVal notificationMessage As String, _
                            ByVal notificationSource As String)
-        Dim msgBox As New DialogResult
-        msgBox = MessageBox.Show(notificationMessage, notificationSource)
+        MessageBox.Show(notificationMessage, notificationSource)
     End Sub
 
     Public Sub EmitSuccess()
@@ -412,7 +411,7 @@ Public Class frmAssignRFIDTag
                                                     MessageBoxButtons.YesNo, MessageBoxIcon.Question, _
                                                     MessageBoxDefaultButton.Button1)
             If lngReply = Windows.Forms.DialogResult.Yes Then
-                Dim lngReply2 As Long = MessageBox.Show("Please point the handheld close to the RFID tag without pressing the trigger then click OK.", "Creating new RFID number...", _
+                MessageBox.Show("Please point the handheld close to the RFID tag without pressing the trigger then click OK.", "Creating new RFID number...", _
                                                     MessageBoxButtons.OK, MessageBoxIcon.None, MessageBoxDefaultButton.Button1)
                 Dim strNewRFIDTag As String = "E" & DateTime.Now.ToString("yyyyMMddHHmmssfff000000")
                 ' The tag whose ID is now in the text box is the one rewritten, which is why the

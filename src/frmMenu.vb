@@ -10,8 +10,6 @@ Public Class frmMenu
         ' This overwrites the version text set in the designer with the running assembly's
         ' version.
         lblVersion.Text = g_strAssemblyVersion
-        g_tmrSyncDetect.Enabled = True
-
 
         ' This keeps the on-screen keyboard closed on the menu.
         Me.InputPanel1.Enabled = False

@@ -600,7 +600,6 @@ Module mdlSQLCE
     Public Sub SQLCEDeleteTableRecords(ByVal strTableName As String, ByVal strConnectionString As String)
         ' Delete all records in mobile table 
         Dim strSQL As String
-        Dim mySQLConnection As New SqlCeConnection(strConnectionString)
 
         Try
             strSQL = "DELETE " & strTableName
