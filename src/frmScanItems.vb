@@ -197,7 +197,7 @@ Public Class frmScanItems
     End Function
 
     Private Sub PopulateDG()
-        'p2: retrieve Stocktake records with data not yet uploaded into sql server
+        'Retrieve Stocktake records with data not yet uploaded into sql server
         Try
             Dim dtTemp As DataTable
             Dim objDtNew As DataTable
@@ -368,7 +368,7 @@ Public Class frmScanItems
             Dim intRecordCount As Integer = dtData.Rows.Count
 
             Dim sbTemp As New System.Text.StringBuilder
-            Dim strItemID, strQuantity, strItemDesc, strBinID, strCreatedBy, strDeviceID, strSiteID, strNbrRef, strCreataedDate, strStockYear, strStockRoom, strStockRow, strStockMonth, strTemp, strCSVFilename As String
+            Dim strItemID, strQuantity, strItemDesc, strBinID, strCreatedBy, strDeviceID, strSiteID, strStockYear, strStockRoom, strStockRow, strStockMonth, strTemp, strCSVFilename As String
             Dim dtCreated As DateTime
             Dim strDelimiter As String = ","
 
@@ -428,7 +428,7 @@ Public Class frmScanItems
     End Sub
 
     Private Sub frmScanItems_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim intMonthIndex, intYear As Integer
+        Dim intYearOffset, intYear As Integer
 
         Try
             Cursor.Current = Cursors.WaitCursor
@@ -436,9 +436,9 @@ Public Class frmScanItems
             cboYear.Items.Add("")
             ' After the blank entry, fills the list with the current year and two years either
             ' side: indices 1 to 5 hold Y-2 to Y+2.
-            For intMonthIndex = -2 To 2
+            For intYearOffset = -2 To 2
                 intYear = DateTime.Now.Year
-                cboYear.Items.Add(intYear + intMonthIndex)
+                cboYear.Items.Add(intYear + intYearOffset)
             Next
             Call PopulateDG()
 
