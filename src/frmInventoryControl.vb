@@ -429,7 +429,7 @@ Public Class frmInventoryControl
     Private Sub btnAddItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnAddItem.Click
         Try
             Dim blnSaveAsInvalidItem As Boolean
-            Dim blnContinute As Boolean
+            Dim blnContinue As Boolean
 
             Try
                 Me.lblStatus.Visible = True
@@ -446,7 +446,7 @@ Public Class frmInventoryControl
                 Dim strItemDesc As String = Me.lblItemDesc.Text.Trim
                 Dim strScannedQty As String = Me.txtIssueQty.Text.Trim
                 blnSaveAsInvalidItem = False
-                blnContinute = False
+                blnContinue = False
 
                 If strItemID.Length = 0 Then
                     MessageBox.Show("Please select Item!", "Warning")
@@ -545,18 +545,18 @@ Public Class frmInventoryControl
                     If MessageBox.Show(strMessage, "Warning", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.No Then Return
 
                     blnSaveAsInvalidItem = True
-                    blnContinute = True
+                    blnContinue = True
                 End If
 
                 If Not blnSaveAsInvalidItem Then
                     If (MessageBox.Show("Are you sure want to add this item?" + vbNewLine + vbNewLine + "ItemID: " + strItemID + vbNewLine + "Desc: " + strItemDesc + vbNewLine + Me.lblScannedQty.Text + " " + strScannedQty, "Adding Item", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = DialogResult.Yes) Then
-                        blnContinute = True
+                        blnContinue = True
                     Else
-                        blnContinute = False
+                        blnContinue = False
                     End If
                 End If
 
-                If blnContinute Then
+                If blnContinue Then
                     Dim loadRic As New clsLoadRic
 
                     loadRic.RequesterID = g_strRequestorID
