@@ -138,25 +138,25 @@ Public Class frmReceipt
             ' Runs only on the UI thread, because the Invoke above re-enters this method there.
             myData = m_myScanAPI.Reader.GetNextReaderData()
 
-            Dim m_read_result As Symbol.Results
-            m_read_result = myData.Result
+            Dim myResult As Symbol.Results
+            myResult = myData.Result
 
-            If m_read_result = Symbol.Results.SUCCESS Then
+            If myResult = Symbol.Results.SUCCESS Then
                 HandleData(myData)
                 ' Each read is single-shot. Without this restart, scanning stops after the first
                 ' barcode.
                 m_myScanAPI.StartRead(False)
             Else
-                ' Two result codes restart the read. One is ignored without a restart. Two more
-                ' stop and then restart. Any other failure is shown to the user.
-                If m_read_result = -1610612706 Then
+                ' A timeout restarts the read and a cancel is ignored. A device failure or an
+                ' incompatible read stops and then restarts. Any other failure is shown to the user.
+                If myResult = Symbol.Results.E_SCN_READTIMEOUT Then
                     m_myScanAPI.StartRead(False)
-                ElseIf m_read_result = -1610612707 Then
+                ElseIf myResult = Symbol.Results.E_SCN_READCANCELLED Then
                 Else
-                    If m_read_result = -1610612725 Then
+                    If myResult = Symbol.Results.E_SCN_DEVICEFAILURE Then
                         m_myScanAPI.StopRead()
                         m_myScanAPI.StartRead(False)
-                    ElseIf m_read_result = -1610612701 Then
+                    ElseIf myResult = Symbol.Results.E_SCN_READINCOMPATIBLE Then
                         m_myScanAPI.StopRead()
                         m_myScanAPI.StartRead(False)
                     Else
